@@ -569,16 +569,20 @@ DoneReading:
 			GoTo DoneReading
 		End If 
 
-        ' As with components, the count assumes exactly one matching row.
-        PrintLine(Fileoutput, "Number= " & ToSTR(Num - 1))
+        ' As with components, the kept rows are gathered first so the written count matches them.
+        Dim KeptRows As New System.Collections.Generic.List(Of String)
 		For i = 1 To Num
 			Temp = LineInput(Fileinput)
 			TempCustomIndex = 1
 			Call GetStringData(Temp, TempCustomIndex, sep, STRINGDATUM, Dummy, True)
 			If STRINGDATUM <> FluidName Then
-				PrintLine(Fileoutput, Temp.Trim)
+				KeptRows.Add(Temp.Trim)
 			End If 
 		Next i
+		PrintLine(Fileoutput, "Number= " & ToSTR(KeptRows.Count))
+		For Each KeptRow As String In KeptRows
+			PrintLine(Fileoutput, KeptRow)
+		Next KeptRow
 		
 		'Finish reading database
 		Do Until EOF(Fileinput)

@@ -129,9 +129,8 @@ DBError:
 
         ReadNumberOfItems(FN2, "Number", N, ierr, False)
         If ierr <> 0 Then GoTo DBError
-        ' Writes the count as N-1 before the records are scanned, which assumes exactly one record
-        ' carries the name.
-        PrintLine(FN1, "Number= " & CommonStrings.ToSTR(N - 1))
+        ' The kept records are gathered first so the written count matches them.
+        Dim KeptRecords As New System.Collections.Generic.List(Of String)
 
         For i = 1 To N
 
@@ -141,9 +140,13 @@ DBError:
 
             ' Every record whose first field matches is dropped, compared without regard to case.
             If MatchString <> Insulationname Then
-                PrintLine(FN1, strTmp.Trim)
+                KeptRecords.Add(strTmp.Trim)
             End If
         Next i
+        PrintLine(FN1, "Number= " & CommonStrings.ToSTR(KeptRecords.Count))
+        For Each KeptRecord As String In KeptRecords
+            PrintLine(FN1, KeptRecord)
+        Next KeptRecord
         Do Until EOF(FN2)
 
             strTmp = LineInput(FN2)

@@ -43,10 +43,9 @@ Partial Friend Module DBCustom_Mod
 			'save the number
 			ReadNumberOfItems(SourceFileNum, "Number", Count, ErrCode, False)
 			If (ErrCode = 0) Then
-				' The count written is one less than the count read, so exactly one record in
-				' the section is expected to carry IDToDelete. For example, 5 records with one
-				' match gives "Number= 4".
-				PrintLine(ResultsFileNum, "Number= " & CommonStrings.ToSTR(Count - 1))
+				' The kept records are gathered first so the written count matches them. For
+				' example, 5 records with one match gives "Number= 4".
+				Dim KeptRecords As New System.Collections.Generic.List(Of String)
 				For RecordNum = 1 To Count
 					RecordName = LineInput(SourceFileNum)
 					ParserPos = 1
@@ -55,9 +54,13 @@ Partial Friend Module DBCustom_Mod
 					GetIntegerData(RecordName, ParserPos, SepType, ComponentType, ErrCode)
 					GetIntegerData(RecordName, ParserPos, SepType, ItemConnectivityID, ErrCode)
 					If ItemConnectivityID <> IDToDelete Then
-						PrintLine(ResultsFileNum, RecordName.Trim)
+						KeptRecords.Add(RecordName.Trim)
 					End If
 				Next RecordNum
+				PrintLine(ResultsFileNum, "Number= " & CommonStrings.ToSTR(KeptRecords.Count))
+				For Each KeptRecord As String In KeptRecords
+					PrintLine(ResultsFileNum, KeptRecord)
+				Next KeptRecord
 			Else
 				GoTo Begin_Error
 			End If

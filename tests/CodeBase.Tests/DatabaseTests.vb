@@ -421,4 +421,42 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' A delete from a library section of a key that no row carries, or that several rows share
+    ' (as a second copy into the library leaves them): the section's count is the rows kept, so
+    ' the rows after it are still read as the next section. Additional losses go by their ID,
+    ' insulations and fluids by their name.
+    <Test>
+    Public Sub LibraryDeleteCountsTheRowsKept()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Dim Index As Integer = GetDBIndex(GetDBName(UserData_FileName))
+        Assert.That(Index, [Is].GreaterThan(0))
+        Dim Insulations As Integer = NumCustomInsulations, Fluids As Integer = NumCustomFluids
+        Try
+            File.WriteAllLines(UserData_FileName, {"[ADDITIONAL LOSSES]", "Number= 3", "1,5,Bend A", "1,5,Bend B", "1,6,Bend C",
+                                                   "[INSULATION DATA]", "Number= 3", "Test Foam,1", "Test Foam,1", "Glass,1",
+                                                   "[Fluid List]", "Number= 3", "Test Brine,1", "Test Brine,1", "Oil,1", "", "[Area Change List]", "Number= 1"})
+            DelCstmAddLoss(Index, 7)
+            Assert.That(File.ReadAllLines(UserData_FileName).Take(5), [Is].EqualTo({"[ADDITIONAL LOSSES]", "Number= 3", "1,5,Bend A", "1,5,Bend B", "1,6,Bend C"}))
+            DelCstmAddLoss(Index, 5)
+            ReDim Preserve CustomInsulationObj(Insulations + 1)
+            CustomInsulationObj(Insulations + 1) = New Insulation With {.Name = "Test Foam", .DBSourceNum = Index}
+            NumCustomInsulations = Insulations + 1
+            DelCstmInsulation(Index, "Test Foam")
+            ReDim Preserve CustomFluidObj(Fluids + 1)
+            CustomFluidObj(Fluids + 1) = New Fluid With {.FluidName = "Test Brine", .DBSourceNum = Index}
+            NumCustomFluids = Fluids + 1
+            DelCstmFluid(Index, "Test Brine")
+            Assert.That(File.ReadAllLines(UserData_FileName), [Is].EqualTo({"[ADDITIONAL LOSSES]", "Number= 1", "1,6,Bend C",
+                                                                            "[INSULATION DATA]", "Number= 1", "Glass,1",
+                                                                            "[Fluid List]", "Number= 1", "Oil,1", "", "[Area Change List]", "Number= 1"}))
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            NumCustomInsulations = Insulations
+            ReDim Preserve CustomInsulationObj(Insulations)
+            NumCustomFluids = Fluids
+            ReDim Preserve CustomFluidObj(Fluids)
+        End Try
+    End Sub
+
 End Class
