@@ -291,13 +291,13 @@ Partial Friend Class DBCreate_Cost_Form
 						UsageText = .TextMatrix(2, eventArgs.Col)
 						If SizeCostItem(UsageText) Then
 							UsageText = .TextMatrix(6, eventArgs.Col)
-							.ComboList = CostDB.ListTablesInCombo(ROOT.scaletableEnum.scaletablePower, GetTableUsageFromText(UsageText))
+							.ComboList = CostDB.ListTablesInCombo(ROOT.scaletableEnum.scaletableCv, GetTableUsageFromText(UsageText))
 						End If
 					ElseIf (JctType = ROOT.JctTypeEnum.JctTypeCentPump) Then 
 						UsageText = .TextMatrix(2, eventArgs.Col)
 						If SizeCostItem(UsageText) Then
 							UsageText = .TextMatrix(6, eventArgs.Col)
-							.ComboList = CostDB.ListTablesInCombo(ROOT.scaletableEnum.scaletableCv, GetTableUsageFromText(UsageText))
+							.ComboList = CostDB.ListTablesInCombo(ROOT.scaletableEnum.scaletablePower, GetTableUsageFromText(UsageText))
 						End If
 					Else
 						UsageText = .TextMatrix(2, eventArgs.Col)
