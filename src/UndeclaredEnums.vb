@@ -4731,8 +4731,8 @@ End Enum
 ''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb.</summary>
 Public Enum eOptimizeFlag
     None
-    CostOnly
-    CostAndReduced
+    CostOnly = 2 ' the OptimizeFlag values CheckValve_Form.ComAliasAndArrangeForm.vb stores: 0, 2 and 3
+    CostAndReduced = 3
 End Enum
 
 ''' <summary>Used in Scenario.UpdateScenario.vb.</summary>
@@ -4976,8 +4976,8 @@ End Enum
 ''' <summary>Used in Branch_Form.LoadBranchData.vb.</summary>
 Public Enum PipeOptFlagEnum
     usNoSzCstRpt
-    usOnlyCstRpt
-    usSzAndCstRpt
+    usOnlyCstRpt = 2 ' the OptimizeFlag values Branch_Form.ArrangeFormAndUnloadData.vb stores: 0, 2 and 3
+    usSzAndCstRpt = 3
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
@@ -5029,8 +5029,8 @@ End Enum
 ''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum OptimizeOptionEnum
     DoNotOptimize
-    IncludeCostOnly
-    DesignAndCost
+    IncludeCostOnly = 2 ' the OptimizeFlag values ReliefValve_Form.ArrangeAndLossMultipliers.vb stores: 0, 2 and 3
+    DesignAndCost = 3
 End Enum
 
 ''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
@@ -5117,8 +5117,8 @@ End Enum
 ''' <summary>Used in Bend_Form.LoadElbowData.vb.</summary>
 Public Enum JctmodelSpecsCompute
     JctModelSpecsIgnore
-    JctModelOptimizeReport
-    JctModelOptimizeSolutionMode
+    JctModelOptimizeReport = 2 ' the OptimizeFlag values Bend_Form.CommonJunctionFormInterface.vb stores: 0, 2 and 3
+    JctModelOptimizeSolutionMode = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.OutputParameterLists.vb, SelectSpecial_Form.vb.</summary>

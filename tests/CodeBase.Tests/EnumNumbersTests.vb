@@ -352,4 +352,40 @@ Public Class EnumNumbersTests
         Assert.That(Down, [Is].EqualTo({0, 30, 20, 10}), "descending")
     End Sub
 
+    ' A junction window shows the cost option its junction holds as the window's OK writes it (0
+    ' not included, 2 cost report only, 3 all): with automated sizing in use, a check valve, a
+    ' branch, a bend and a relief valve holding 2 open on cost report only.
+    <Test>
+    Public Sub JunctionWindowsShowTheirCostReportOnlyCode()
+        StartBehindLicenceCheck()
+        ANSEnabled = True
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Try
+            Dim Cancel As Boolean
+            For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.BRANCH, JunctionTypeEnum.ELBOW, JunctionTypeEnum.RELIEF_VALVE}
+                Dim Index As Integer = BuildTwoPipeModel(Kind)
+                If Kind = JunctionTypeEnum.RELIEF_VALVE Then JctObj(Index).JReliefValve.ValveType = ReliefValveTypeConstants.Internal
+                JctObj(Index).SpecificJunctionType.OptimizeFlag = 2
+                Dim Shown As String = "none"
+                FORMWorkspace.WorkspaceJctIndex = Index
+                Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                    Function(F)
+                        If Not (TypeOf F Is CheckValve_Form OrElse TypeOf F Is Branch_Form OrElse TypeOf F Is Bend_Form OrElse TypeOf F Is ReliefValve_Form) Then Return False
+                        Dim Window As Object = F
+                        For Each Opt In CType(Window.FRM_Sizing, Windows.Forms.Control).Controls.OfType(Of Windows.Forms.RadioButton)()
+                            If Opt.Checked Then Shown = Opt.Name
+                        Next
+                        Window.BTN_Cancel.PerformClick()
+                        Return True
+                    End Function)
+                Assert.That(Log.Failure, [Is].Null, Kind.ToString())
+                Assert.That(Shown, [Is].EqualTo("OPT_IncludeCost_CostReportOnly"), Kind.ToString())
+                ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            Next
+        Finally
+            ANSEnabled = False
+            FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeUnavailable
+        End Try
+    End Sub
+
 End Class
