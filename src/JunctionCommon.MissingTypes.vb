@@ -14,8 +14,8 @@ Partial Class JunctionCommon
     ''' <summary>Used in TeeWye_Form.LoadTransferAndPipeCombos.vb.</summary>
     Public Enum DesignFlagEnum
         DoNotSpecify
-        SolveFlow
-        Solve3Way
+        SolveFlow = 2 ' the OptimizeFlag values the junctions read as cost report only and all: 0, 2 and 3
+        Solve3Way = 3
     End Enum
     ''' <summary>Used in ControlValve.SolverDataSetup.vb.</summary>
     Public Enum FailureActionInletEnum

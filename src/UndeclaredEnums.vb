@@ -4292,9 +4292,9 @@ End Enum
 ''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb, Orifice_Form.LoadOrificeData.vb, Tank.FillJctTypeGrid.vb.</summary>
 Public Enum OptimizeType
     kInLPP
-    OptNone
-    OptCostReportOnly
-    OptAndCostReport
+    OptNone = 0 ' the OptimizeFlag values Orifice_Form.ConstantsAndLossGridEdits.vb stores: 0, 2 and 3
+    OptCostReportOnly = 2
+    OptAndCostReport = 3
 End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>
@@ -4586,8 +4586,8 @@ End Enum
 ''' <summary>Used in HeatExchanger_Form.ArrangeFormAndTubeData.vb, Pipe_Cls.CostLinkAndSegmentProperties.vb, SizingSummary_Form.CommonSizeGroupsAndConstraints.vb.</summary>
 Public Enum optimizeEnum
     optimizeOff
-    OptimizeCost
-    OptimizeBoth
+    OptimizeCost = 2 ' the OptimizeFlag values the heat exchanger reads (HeatExchanger.JctTypePopUpAndCopy.vb): 0, 2 and 3
+    OptimizeBoth = 3
     PipeDifferentLengthsEndsConstantSameMatChapSize = 5 ' Pipe_Cls.CostLinkAndSegmentProperties.vb:255 '5: a sized pipe (optlevelDiscrete, as SizingCostAssignments_UC sets it)
     PipeDifferentChapMatSizeBasedOnPipeLink = 1 ' Pipe_Cls.CostLinkAndSegmentProperties.vb:257 '1: a dependent pipe (optlevelDependentDesignCase)
     optimizeREQUIRED = 5 ' the number it had
@@ -4872,8 +4872,8 @@ End Enum
 ''' <summary>Used in HeatExchanger_Form.LoadHexData.vb.</summary>
 Public Enum SpecWinOptimize
     DoNotOptimize
-    CostReportOnly
-    AutomatedSize
+    CostReportOnly = 2 ' the OptimizeFlag values HeatExchanger_Form.ArrangeFormAndTubeData.vb stores: 0, 2 and 3
+    AutomatedSize = 3
 End Enum
 
 ''' <summary>Used in Workspace_Mod.SwitchPipeAndZoomFit.vb.</summary>
@@ -5036,8 +5036,8 @@ End Enum
 ''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum OptimizeFlags
     NoOptimization
-    OptimizeReportOnly
-    IncludeInOptimize
+    OptimizeReportOnly = 2 ' the OptimizeFlag values ControlValve_Form.TransientGraphAndUnload.vb stores: 0, 2 and 3
+    IncludeInOptimize = 3
 End Enum
 
 ''' <summary>Used in Optimization_Mod.RangeSetsJctListsAndGA.vb.</summary>

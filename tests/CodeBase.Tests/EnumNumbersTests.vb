@@ -353,24 +353,31 @@ Public Class EnumNumbersTests
     End Sub
 
     ' A junction window shows the cost option its junction holds as the window's OK writes it (0
-    ' not included, 2 cost report only, 3 all): with automated sizing in use, a check valve, a
-    ' branch, a bend and a relief valve holding 2 open on cost report only.
+    ' not included, 2 cost report only, 3 all): with automated sizing in use, a 2 opens on cost
+    ' report only; without it, the control valve shows a 3 as cost report only and the orifice a 0
+    ' as not included.
     <Test>
     Public Sub JunctionWindowsShowTheirCostReportOnlyCode()
         StartBehindLicenceCheck()
-        ANSEnabled = True
-        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim Cases = {
+            (JunctionTypeEnum.CHECK_VALVE, 2, True, "CostReportOnly"), (JunctionTypeEnum.BRANCH, 2, True, "CostReportOnly"),
+            (JunctionTypeEnum.ELBOW, 2, True, "CostReportOnly"), (JunctionTypeEnum.RELIEF_VALVE, 2, True, "CostReportOnly"),
+            (JunctionTypeEnum.HEAT_EXCH, 2, True, "CostReportOnly"), (JunctionTypeEnum.TEE_AND_WYE, 2, True, "CostReportOnly"),
+            (JunctionTypeEnum.CONTROL_VALVE, 3, False, "CostReportOnly"), (JunctionTypeEnum.ORIFICE, 0, False, "DoNotInclude")}
         Try
             Dim Cancel As Boolean
-            For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.BRANCH, JunctionTypeEnum.ELBOW, JunctionTypeEnum.RELIEF_VALVE}
+            For Each C In Cases
+                Dim Kind As JunctionTypeEnum = C.Item1
+                ANSEnabled = C.Item3
+                FORMMDI.APS_ANS_SizingMode = If(C.Item3, aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork, aps_ans_sizingmodeEnum.aps_ans_sizingmodeUnavailable)
                 Dim Index As Integer = BuildTwoPipeModel(Kind)
                 If Kind = JunctionTypeEnum.RELIEF_VALVE Then JctObj(Index).JReliefValve.ValveType = ReliefValveTypeConstants.Internal
-                JctObj(Index).SpecificJunctionType.OptimizeFlag = 2
+                If Kind = JunctionTypeEnum.HEAT_EXCH Then JctObj(Index).JHeatExch.OptimizeFlag = C.Item2 Else JctObj(Index).SpecificJunctionType.OptimizeFlag = C.Item2
                 Dim Shown As String = "none"
                 FORMWorkspace.WorkspaceJctIndex = Index
                 Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
                     Function(F)
-                        If Not (TypeOf F Is CheckValve_Form OrElse TypeOf F Is Branch_Form OrElse TypeOf F Is Bend_Form OrElse TypeOf F Is ReliefValve_Form) Then Return False
+                        If Not {"CheckValve_Form", "Branch_Form", "Bend_Form", "ReliefValve_Form", "HeatExchanger_Form", "TeeWye_Form", "ControlValve_Form", "Orifice_Form"}.Contains(F.GetType().Name) Then Return False
                         Dim Window As Object = F
                         For Each Opt In CType(Window.FRM_Sizing, Windows.Forms.Control).Controls.OfType(Of Windows.Forms.RadioButton)()
                             If Opt.Checked Then Shown = Opt.Name
@@ -379,7 +386,7 @@ Public Class EnumNumbersTests
                         Return True
                     End Function)
                 Assert.That(Log.Failure, [Is].Null, Kind.ToString())
-                Assert.That(Shown, [Is].EqualTo("OPT_IncludeCost_CostReportOnly"), Kind.ToString())
+                Assert.That(Shown, [Is].EqualTo("OPT_IncludeCost_" & C.Item4), Kind.ToString())
                 ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
             Next
         Finally
