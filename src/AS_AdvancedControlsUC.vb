@@ -502,7 +502,9 @@ Partial Public Class AS_AdvancedControlsUC
         tempSolutionData = ComponentData.SolutionData
 
         'read data from ini file
+        AdvancedControlsData.TransferDataToExternalObjects(AnalysisSetup.Section.AdvancedParameters)
         Read_INI_AdvancedSolutionParameters(ComponentData.SolutionData)
+        AdvancedControlsData.CopyMeFrom(New AnalysisSetup.MiscData, AnalysisSetup.Section.AdvancedParameters)
 
         'fill in grid with new data
         FillAdvancedControlsGrid()
@@ -531,6 +533,7 @@ Partial Public Class AS_AdvancedControlsUC
 
             'transfers values in grid to solution data
             TransferData()
+            AdvancedControlsData.TransferDataToExternalObjects(AnalysisSetup.Section.AdvancedParameters)
 
             'write over ini file with new info
             Write_INI_AdvancedSolutionParameters()

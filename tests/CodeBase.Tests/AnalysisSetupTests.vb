@@ -199,4 +199,40 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
+    ' Advanced Parameters: User Default shows the relative tolerance stored in the settings file,
+    ' and Set as Default stores the one the grid shows.
+    <Test>
+    Public Sub AdvancedParametersUserDefaultsFollowTheGrid()
+        StartBehindLicenceCheck()
+        Dim Ini As Byte() = IO.File.ReadAllBytes(INI_FileName)
+        Dim Shown As String = ""
+        Try
+            Dim Old As ComponentData.SolutionInfo = ComponentData.SolutionData
+            ComponentData.SolutionData.ResistanceTol = 0.007F
+            Write_INI_AdvancedSolutionParameters()
+            ComponentData.SolutionData = Old
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith("Miscellaneous")), {EventArgs.Empty})
+                    AnswerNested(Sub() ClickSection(F, "Advanced Parameters"))
+                    Dim UC As AS_AdvancedControlsUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_AdvancedControlsUC)().First()
+                    Dim Row As Integer = CommonControls.GridRowForObjIndex(UC.GRD_AdvancedParams, 2, 1)
+                    AnswerNested(Sub() UC.BTN_AdvUserDefault.PerformClick())
+                    Shown = UC.GRD_AdvancedParams.TextMatrix(Row, CommonConstants.GRD_PARAM_VALUE_COL)
+                    UC.GRD_AdvancedParams.TextMatrix(Row, CommonConstants.GRD_PARAM_VALUE_COL) = "0.005"
+                    AnswerNested(Sub() UC.BTN_AdvSetAsDefault.PerformClick())
+                    CType(F.Controls.Find("BTN_Cancel", True)(0), Button).PerformClick()
+                    Return True
+                End Function, DialogResult.Yes)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Shown, [Is].EqualTo("0.007"), "the tolerance shown by User Default")
+            Dim Stored As New ComponentData.SolutionInfo
+            Read_INI_AdvancedSolutionParameters(Stored)
+            Assert.That(Stored.ResistanceTol, [Is].EqualTo(0.005F), "the tolerance stored by Set as Default")
+        Finally
+            IO.File.WriteAllBytes(INI_FileName, Ini)
+        End Try
+    End Sub
+
 End Class
