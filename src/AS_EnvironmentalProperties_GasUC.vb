@@ -274,8 +274,10 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
             Case Me.mAllData.Name : ComponentData.ScenarioMgr.Scenario(ComponentData.ScenarioMgr.CurrentNumber).SetSysPropsSameAsParent_Arrow(0)
         End Select
 
-        ' The panel reloads from EnvironmentalPropData after the copy, replacing whatever is shown
-        ' in the boxes.
+        ' The System Data and All Data copies go into the model's system data, so
+        ' EnvironmentalPropData takes the environmental values from there. The panel then reloads
+        ' from EnvironmentalPropData, replacing whatever is shown in the boxes.
+        If e.ClickedItem IsNot Me.mFluidData Then EnvironmentalPropData.SystemProps.CopyMeFrom(ComponentData.SystemData, AnalysisSetup.Section.EnvironmentalProperties, True)
         Load_EnvironmentalProperties()
 
         Me.Cursor = Cursors.Default

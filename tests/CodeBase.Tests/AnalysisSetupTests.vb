@@ -235,4 +235,37 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
+    ' Environmental Properties in a child scenario: Same as Parent, System Data, shows the parent's
+    ' gravity in the panel, and OK keeps it.
+    <Test>
+    Public Sub EnvironmentalSameAsParentShowsAndKeepsParentValues()
+        PipeEditTests.BuildOnePipeModel()
+        Try
+            Dim Api As New AFTAPI.AFTAPIService
+            Dim BasePath As String = ScenarioMgr.Scenario(1).FullPath
+            Assert.That(Api.AFTAPICreateScenario(BasePath, "Child"), Does.Not.StartWith("Error"))
+            Assert.That(Api.AFTAPISetScenario(BasePath & ScenarioMgr.ScenarioPathSeparator & "Child"), Does.Not.StartWith("Error"))
+            Dim ParentGravity As Single = ComponentData.SystemData.Gravity
+            ComponentData.SystemData.Gravity = ParentGravity + 1
+            Dim Shown As String = ""
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    AnswerNested(Sub() GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith("Environmental Properties")), {EventArgs.Empty}))
+                    AnswerNested(Sub() ClickSection(F, "Environmental Properties"))
+                    Dim UC As AS_EnvironmentalProperties_GasUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_EnvironmentalProperties_GasUC)().First()
+                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(UC.cmData, {New ToolStripItemClickedEventArgs(UC.mSystemData)})
+                    Shown = UC.TXT_Gravity.Text
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Shown, [Is].EqualTo(CStr(ParentGravity)))
+            Assert.That(ComponentData.SystemData.Gravity, [Is].EqualTo(ParentGravity))
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+        End Try
+    End Sub
+
 End Class
