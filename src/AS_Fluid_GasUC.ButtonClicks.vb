@@ -474,7 +474,7 @@ Partial Friend Class AS_Fluid_GasUC
         Else
             WorkspaceChangeFlag = True
         End If
-        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput
         Call UnloadFormObjects()
         Cursor.Current = Windows.Forms.Cursors.Default
     End Sub
