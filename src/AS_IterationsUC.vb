@@ -77,7 +77,8 @@ Friend Class AS_IterationsUC
 
     End Sub
     ''' <summary>
-    ''' Set by the Leave handlers when a range warning was raised.
+    ''' Set by the Leave handlers when a range warning was raised. DataOnCloseOK reads and clears
+    ''' it.
     ''' </summary>
     Private ValidationWarningShowing As Boolean = False
 
@@ -421,11 +422,12 @@ Friend Class AS_IterationsUC
         ' set the cursor
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        CloseFormFlag = True
+        ' CloseFormFlag is False when a Leave handler raised a range warning since the last OK.
+        ' The warning is used up here, so a later OK passes once the Leave checks pass.
+        CloseFormFlag = Not ValidationWarningShowing
+        ValidationWarningShowing = False
 
         ErrorFlag = False
-        ' CloseFormFlag is set to True just above. The Leave handlers are the only shown code that
-        ' sets it back to False.
         DataOnCloseOK = Not ErrorFlag
 
     End Function
