@@ -37,11 +37,15 @@ Namespace AnalysisSetup
 
         Friend Overrides Function IsEquivalentTo(CostDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Boolean
             Dim cd As CostData = TryCast(CostDataIn, CostData)
-            ' Only CostMode is compared. Differences in CostInfo alone never make two copies
-            ' unequal or appear in the differences list.
+            ' CostMode and the cost values entered in CostInfo are compared. The cost level, cost
+            ' types, unit names and warning flag are left out, as the cost panel rewrites them when
+            ' it is only shown. Differences in CostInfo alone do not appear in the differences list.
             If cd Is Nothing Then Return False
             With cd
                 If CostMode <> .CostMode Then Return False
+                If CostInfo.SystemLife <> .CostInfo.SystemLife Or CostInfo.InterestRate <> .CostInfo.InterestRate Or
+                    CostInfo.InflationRate <> .CostInfo.InflationRate Or CostInfo.MaxInitialCost <> .CostInfo.MaxInitialCost Or
+                    CostInfo.EnergyCostSource <> .CostInfo.EnergyCostSource Or CostInfo.EnergyCostValue <> .CostInfo.EnergyCostValue Then Return False
             End With
             Return True
         End Function

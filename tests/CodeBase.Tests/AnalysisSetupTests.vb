@@ -268,4 +268,19 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
+    ' Cost settings: a change of the system life alone, or of the energy cost alone, makes the
+    ' section differ.
+    <Test>
+    Public Sub CostSettingsChangeMakesCostSectionDiffer()
+        StartBehindLicenceCheck()
+        Dim Before As New AnalysisSetup.CostData
+        Dim After As New AnalysisSetup.CostData
+        Assert.That(After.IsEquivalentTo(Before), [Is].True)
+        After.CostInfo.SystemLife = Before.CostInfo.SystemLife + 1
+        Assert.That(After.IsEquivalentTo(Before), [Is].False)
+        After.CopyMeFrom(Before)
+        After.CostInfo.EnergyCostValue = Before.CostInfo.EnergyCostValue + 0.1F
+        Assert.That(After.IsEquivalentTo(Before), [Is].False)
+    End Sub
+
 End Class
