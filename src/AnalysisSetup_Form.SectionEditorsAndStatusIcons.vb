@@ -202,7 +202,7 @@ Partial Public Class AnalysisSetup_Form
       Case AnalysisSetup.Section.Fluid
         Dim UC As AS_Fluid_GasUC = CType(PNL_SectionUCSpace.Controls(0), AS_Fluid_GasUC)
         If UC IsNot Nothing Then
-          If Not UC.TransferSystemData(CType(TransferDataFromUCToAnalysisSetupData, AS_Fluid_GasUC.SystemPropertiesDataBlock), ViaTimer) Then Return False
+          If Not UC.TransferSystemData(AS_Fluid_GasUC.SystemPropertiesDataBlock.Fluid, ViaTimer) Then Return False
           WorkingAnalysisData.FluidData.CopyMeFrom(UC.FluidData, AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP)
         Else
           Return False
