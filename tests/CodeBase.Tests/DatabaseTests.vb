@@ -389,4 +389,74 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' A valve whose data set name is blank (an empty field in its model line) or names no loaded
+    ' data set, added to the local user library (Database > Add Junction to Library): the library
+    ' gets the valve with no data set.
+    <Test>
+    Public Sub JunctionWithoutLoadedDataSetAddedToLibrary()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Try
+            FileNew()
+            Dim Api As New AFTAPI.AFTAPIService()
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 1, 100, 100), [Is].Empty)
+            JctObj(1).JValve.LossValueUser = 20
+            SelectObjectGraphics(1)
+            For Each DataSetName As String In {"", "Missing Curve"}
+                JctObj(1).RawDataFileName = DataSetName
+                Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_Database_AddComponent.PerformClick(),
+                    Function(F)
+                        If Not TypeOf F Is DBAdd_Component_Form Then Return False
+                        CType(F, DBAdd_Component_Form).TXT_Name.Text = "Valve " & DataSetName.Length
+                        CType(F, DBAdd_Component_Form).BTN_OK.PerformClick()
+                        Return True
+                    End Function)
+                Assert.That(Log.Failure, [Is].Null)
+                Assert.That(Log.Messages, [Is].Empty)
+                Assert.That(File.ReadAllLines(UserData_FileName).Any(Function(L) L.StartsWith("Valve " & DataSetName.Length & ",")), [Is].True, DataSetName)
+            Next
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            FileNew()
+        End Try
+    End Sub
+
+    ' A delete from a library section of a key that no row carries, or that several rows share
+    ' (as a second copy into the library leaves them): the section's count is the rows kept, so
+    ' the rows after it are still read as the next section. Additional losses go by their ID,
+    ' insulations and fluids by their name.
+    <Test>
+    Public Sub LibraryDeleteCountsTheRowsKept()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Dim Index As Integer = GetDBIndex(GetDBName(UserData_FileName))
+        Assert.That(Index, [Is].GreaterThan(0))
+        Dim Insulations As Integer = NumCustomInsulations, Fluids As Integer = NumCustomFluids
+        Try
+            File.WriteAllLines(UserData_FileName, {"[ADDITIONAL LOSSES]", "Number= 3", "1,5,Bend A", "1,5,Bend B", "1,6,Bend C",
+                                                   "[INSULATION DATA]", "Number= 3", "Test Foam,1", "Test Foam,1", "Glass,1",
+                                                   "[Fluid List]", "Number= 3", "Test Brine,1", "Test Brine,1", "Oil,1", "", "[Area Change List]", "Number= 1"})
+            DelCstmAddLoss(Index, 7)
+            Assert.That(File.ReadAllLines(UserData_FileName).Take(5), [Is].EqualTo({"[ADDITIONAL LOSSES]", "Number= 3", "1,5,Bend A", "1,5,Bend B", "1,6,Bend C"}))
+            DelCstmAddLoss(Index, 5)
+            ReDim Preserve CustomInsulationObj(Insulations + 1)
+            CustomInsulationObj(Insulations + 1) = New Insulation With {.Name = "Test Foam", .DBSourceNum = Index}
+            NumCustomInsulations = Insulations + 1
+            DelCstmInsulation(Index, "Test Foam")
+            ReDim Preserve CustomFluidObj(Fluids + 1)
+            CustomFluidObj(Fluids + 1) = New Fluid With {.FluidName = "Test Brine", .DBSourceNum = Index}
+            NumCustomFluids = Fluids + 1
+            DelCstmFluid(Index, "Test Brine")
+            Assert.That(File.ReadAllLines(UserData_FileName), [Is].EqualTo({"[ADDITIONAL LOSSES]", "Number= 1", "1,6,Bend C",
+                                                                            "[INSULATION DATA]", "Number= 1", "Glass,1",
+                                                                            "[Fluid List]", "Number= 1", "Oil,1", "", "[Area Change List]", "Number= 1"}))
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            NumCustomInsulations = Insulations
+            ReDim Preserve CustomInsulationObj(Insulations)
+            NumCustomFluids = Fluids
+            ReDim Preserve CustomFluidObj(Fluids)
+        End Try
+    End Sub
+
 End Class
