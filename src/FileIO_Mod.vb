@@ -576,11 +576,11 @@ AfterInputError:
             ' A field shorter than 15 characters makes Substring throw.
             If ReadText.Substring(0, 15) = "AutoDetectLocal" Then
                 ReadText = ReadText.Substring(16)
-                LocalIterationMode = CInt(Val(ReadText))
-                LocalIterationMode = -1
+                LocalIterationMode = ReadInteger
+                ReadInteger = CInt(Val(ReadText))
                 ' Only when both fields are present does SetLocalIterationVars get False as its
                 ' last argument. Every other layout passes True.
-                Call SOLVMOD2.SetLocalIterationVars(2, LocalIterationMode, False)
+                Call SOLVMOD2.SetLocalIterationVars(LocalIterationMode, ReadInteger, False)
             Else
                 Call SOLVMOD2.SetLocalIterationVars(2, -1, True)
             End If
