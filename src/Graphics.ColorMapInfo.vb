@@ -197,16 +197,14 @@ Partial Module Graphics
                     _Max = 0
                     _Min = 0
                 End If
-                ' Only a non-positive minimum is flipped. Example: min -3, max 5 becomes min 3,
-                ' max 5. Min -8, max 5 becomes 8 and 5, then is swapped to min 5, max 8.
+                ' Only a non-positive minimum is flipped. Data spanning zero runs from 0 to the
+                ' larger magnitude: min -3, max 5 becomes 0 to 5, and min -8, max 5 becomes 0 to 8.
+                ' Data all at or below zero swaps ends: min -8, max -2 becomes 2 to 8.
                 If DisplayAbsValue Then
                     If _Min <= 0 Then
-                        _Min = Math.Abs(_Min)
-                        If _Min > _Max Then
-                            Dim buff = _Max
-                            _Max = _Min
-                            _Min = buff
-                        End If
+                        Dim buff = Math.Abs(_Min)
+                        _Min = If(_Max > 0, 0, Math.Abs(_Max))
+                        _Max = Math.Max(buff, Math.Abs(_Max))
                     End If
                 End If
             End If

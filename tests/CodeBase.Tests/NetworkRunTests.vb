@@ -83,6 +83,33 @@ Public Class NetworkRunTests
         Assert.That(OutputValue(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
     End Sub
 
+    ' J1 100 psia -> P1 (2000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia, and P3 (100 ft) drawn
+    ' from J2 to J4 at 99 psia, so that P3's flow runs against its drawing (negative) and is larger
+    ' than P1's. A colour map of mass flow shown as absolute values (Graphics.ColorMapInfo.vb,
+    ' RefreshMaxMinValues) starts at 0, so P1's smaller flow falls in a band (it started at P3's
+    ' magnitude).
+    <Test>
+    Public Sub AbsoluteColorMapOfFlowsBothWaysStartsAtZero()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 200), [Is].Empty)
+        AddAssignedPressure(Api, 3, 700, 100, "90")
+        AddAssignedPressure(Api, 4, 700, 300, "99")
+        AddPipe(Api, 1, 1, 2, "2000")
+        AddPipe(Api, 2, 2, 3, "500")
+        AddPipe(Api, 3, 2, 4, "100")
+        Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+        RunToCompletion("AbsoluteColorMap")
+        Dim P1 = OutputValue(Api.AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+        Dim P3 = OutputValue(Api.AFTAPIGetPipeOutputValue(3, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+        Assert.That(P3, [Is].LessThan(-Math.Abs(P1)), "P3's lbm/s against its drawing, beyond P1's")
+        Dim Map As New Graphics.ColorMapInfo With {.Group = ComponentData.OutputParamGroupEnum.paramGroupPipe, .Units = "lbm/sec", .DisplayAbsValue = True,
+            .ParamID = AFTAPIParameters.APIParamPipeOutputEquivalentInternalId(AFTAPIParameters.APIParamPipeOutput.MassFlowRate)}
+        Map.RefreshMaxMinValues()
+        Assert.That(Map.Min, [Is].EqualTo(0), "lbm/s at the map's low end")
+        Assert.That(Map.Max, [Is].GreaterThanOrEqualTo(Math.Abs(P3)), "lbm/s at the map's high end")
+    End Sub
+
     ' A transient run (the XTS module; the test stands in for the module check-out) of
     ' J1 100 psia -> P1 -> valve J2 (Cv 500), closing from 2 s to 4 s to 2 % of its Cv -> P2 -> J3
     ' 90 psia, 0 to 4 s in steps of 1 s; the pressure at the valve, graphed against time on Graph
