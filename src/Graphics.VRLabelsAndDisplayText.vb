@@ -35,9 +35,9 @@ Partial Module Graphics
                 'In the original Master, this code (from Master) was an error, as the label was being cleared when solved. 
                 ' VRLabel section did not test for solve condition, so label was never updated until solve. Now display values on VR doesn't use LBL_ObjText.
                 index = PipeObj(i).VRIndex
-                ' This is Exit For, not a skip: the first pipe without a report label ends
-                ' labelling for every pipe after it.
-                If index < 0 Then Exit For
+                ' A pipe without a report label is skipped; the pipes after it are still
+                ' labelled.
+                If index < 0 Then Continue For
                 FORMVisual.LBL_ObjText(index).Text = ""
 
                 'Name and/or Number
@@ -179,8 +179,8 @@ Partial Module Graphics
                 LabelStrings = New List(Of String)
                 FlagText = ""
                 index = JctObj(i).VRIndex
-                ' As for pipes, the first junction without a report label stops the whole loop.
-                If index < 0 Then Exit For
+                ' As for pipes, a junction without a report label is skipped.
+                If index < 0 Then Continue For
                 FORMVisual.LBL_ObjText(index).Text = ""
 
                 'Name and/or Number
