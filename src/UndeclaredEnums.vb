@@ -1041,7 +1041,7 @@ End Enum
 ''' <summary>Used in DBCreate_Cost_Form.ComboEditsAndScaleTables.vb, Dialog_Mod.vb, JunctionCommon.InitialSolverData.vb and 2 more.</summary>
 Public Enum UnitsType
     TIME = 24
-    unitsPressPSI = 100
+    unitsPressPSI = 6
     unitsTimeSeconds = 24
     unitsMassLbm = 28
     unitsTempF = 7
@@ -1049,7 +1049,7 @@ Public Enum UnitsType
     unitsVolumeFlow = 4
     unitsVelocity = 3
     unitsLength = 0
-    unitsPctOpen = 101
+    unitsPctOpen = 22
     unitsPressHead = 102
     unitsVolume = 2
 End Enum

@@ -217,6 +217,26 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
+    ' A valve's transient started by a valve's percent open (50 Percent) reaches the solver as the
+    ' fraction 0.5 it compares with (SolveMod.TransientEvents.vb reads the valve in Decimal): the
+    ' units enum (UnitsType, UndeclaredEnums.vb) numbered the Percent/Fractional family 101, past
+    ' the unit family table, and the solver set-up threw.
+    <Test>
+    Public Sub ValvePercentOpenEventReachesTheSolverAsAFraction()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.VALVE)
+        With JctObj(Index).JValve
+            .JctHasEvents = True
+            .AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+            .EventParameter(0) = eventEnum.eventValvePercentOpen
+            .EventFirstObject(0) = 2
+            .EventValue(0) = 50
+            .EventValueUnits(0) = "Percent"
+        End With
+        JctObj(Index).SetupInitialSolverData(analysisTypeEnum.analysisTypeTransientXTS)
+        Assert.That(JctObj(Index).EventValueSolver(0), [Is].EqualTo(0.5).Within(0.0001))
+    End Sub
+
     ' A flow control valve (type 2) with no special condition keeps its mass flow set-point in
     ' the solver set-up; a closed one (special condition 1) gets none.
     <Test>
