@@ -230,10 +230,10 @@ Friend Partial Class JunctionCommon
                                     mvarEventValueSolver(TransIndex) = .EventValue(TransIndex) * Units_Mod.GetConversionFactor(UnitsType.unitsLength, .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsLength).BaseUnit)
                                     mvarEventFirstObjectIndex(TransIndex) = JctIndexFromTag(mvarEventFirstObject(TransIndex))
                                 Case eventEnum.eventPipeDiffPress, eventEnum.eventPipeDiffStagPress
-                                    ' Pipe differences convert to the base unit of the
-                                    ' pressure-head family, while junction differences above
-                                    ' convert to the base unit of the PSI family.
-                                    mvarEventValueSolver(TransIndex) = Units_Mod.ConvertPressure(.EventValue(TransIndex), .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsPressHead).BaseUnit, -1.0F)
+                                    ' Pipe differences convert to the base unit of the PSI
+                                    ' family, as junction differences above do, the unit the
+                                    ' solver compares the two pipes' pressures in.
+                                    mvarEventValueSolver(TransIndex) = Units_Mod.ConvertPressure(.EventValue(TransIndex), .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsPressPSI).BaseUnit, -1.0F)
                                     mvarEventFirstObjectIndex(TransIndex) = PipeIndexFromTag(mvarEventFirstObject(TransIndex))
                                     ' Pipe difference events need both pipe indices resolved.
                                     mvarEventSecondObjectIndex(TransIndex) = PipeIndexFromTag(mvarEventSecondObject(TransIndex))

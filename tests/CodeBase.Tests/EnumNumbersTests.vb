@@ -237,6 +237,27 @@ Public Class EnumNumbersTests
         Assert.That(JctObj(Index).EventValueSolver(0), [Is].EqualTo(0.5).Within(0.0001))
     End Sub
 
+    ' A valve's transient started by a pipe pressure difference (P1 less P2, 10 kPa in the event's
+    ' Pressure Differential units) reaches the solver as 1.450 psi, the pressure base unit the
+    ' solver compares the two pipes' pressures in (JunctionCommon.InitialSolverData.vb took the
+    ' base unit of a pressure-head family instead, one the unit family table has not).
+    <Test>
+    Public Sub PipePressureDifferenceEventReachesTheSolverInPsi()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.VALVE)
+        With JctObj(Index).JValve
+            .JctHasEvents = True
+            .AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+            .EventParameter(0) = eventEnum.eventPipeDiffPress
+            .EventFirstObject(0) = 1
+            .EventSecondObject(0) = 2
+            .EventValue(0) = 10
+            .EventValueUnits(0) = "kPa"
+        End With
+        JctObj(Index).SetupInitialSolverData(analysisTypeEnum.analysisTypeTransientXTS)
+        Assert.That(JctObj(Index).EventValueSolver(0), [Is].EqualTo(1.450377).Within(0.0001))
+    End Sub
+
     ' A flow control valve (type 2) with no special condition keeps its mass flow set-point in
     ' the solver set-up; a closed one (special condition 1) gets none.
     <Test>
