@@ -110,11 +110,9 @@ Friend Class DBSelect_Form
 		CostInfo = "The Cost library must be associated with an Engineering library "
 		CostInfo = CostInfo & "of components and materials. Please choose a engineering "
 		CostInfo = CostInfo & "library to which this new cost library should be associated."
-		' Without a prior LoadBDListFromExisting call, DBLoadType and ShowStaticDBLevel are forced
-		' to engineering and internal here. Values set by the caller are ignored.
+		' Without a prior LoadBDListFromExisting call, the list is loaded here for the DBLoadType and
+		' ShowStaticDBLevel the caller set (engineering and internal unless set).
 		If DatabasesLoaded = False Then
-			DBLoadType = DatabaseObject.dbcategoryEnum.dbcategoryEngineering
-			ShowStaticDBLevel = DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
 			LoadDBList()
 			DatabasesLoaded = True
 		End If

@@ -459,4 +459,24 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' DBSelect_Form.vb: the library list window, set to cost libraries and shown without its list
+    ' loaded first, lists the cost libraries (it was set back to engineering libraries).
+    <Test>
+    Public Sub LibraryListSetToCostShowsCostLibraries()
+        StartBehindLicenceCheck()
+        Dim Heading As String = Nothing
+        Dim Selector As New DBSelect_Form
+        Selector.DBLoadType = DatabaseObject.dbcategoryEnum.dbcategoryCost
+        Dim Log As DialogLog = RunWithDialogs(Sub() Selector.ShowDialog(),
+            Function(F)
+                If Not TypeOf F Is DBSelect_Form Then Return False
+                Heading = CType(F, DBSelect_Form).LBL_Heading.Text
+                CType(F, DBSelect_Form).BTN_Cancel.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Heading, [Is].EqualTo("Available Cost Libraries"))
+        Assert.That(Selector.DBLoadType, [Is].EqualTo(DatabaseObject.dbcategoryEnum.dbcategoryCost))
+    End Sub
+
 End Class
