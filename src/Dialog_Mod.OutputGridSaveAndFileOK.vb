@@ -375,8 +375,8 @@ Partial Module Dialog_Mod
         With List1
 
             Dim Row As Long
-            For Row = 0 To .RENVEVIAList.Count
-                FileSystem.Print(FileNum, .RENVEVIAList(CInt(Row)))
+            For Row = 0 To .RENVEVIAList.Count - 1
+                FileSystem.PrintLine(FileNum, .RENVEVIAList(CInt(Row)).Name)
             Next
             FileSystem.Print(FileNum, "")
         End With
