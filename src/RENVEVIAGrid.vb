@@ -1137,9 +1137,11 @@ Public Class RENVEVIAGrid
 
         For i = minX To maxX
             Dim currentRow As New Text.StringBuilder
+            Dim rowHasSelection As Boolean = False
             For j = minY To maxY
                 If SelectedCells.Contains(Tuple.Create(i, j)) Then
                     currentRow.Append(Item(i, j))
+                    rowHasSelection = True
                 Else
                     ' In a collapsed row, an unselected cell adds neither text nor a tab.
                     ' Elsewhere it adds an empty field, so the columns stay aligned.
@@ -1154,9 +1156,10 @@ Public Class RENVEVIAGrid
             ' Column 0 (the row label) is prepended only when the selection spans every data
             ' column.
             If minY = 1 And maxY = Cols - 1 AndAlso currentRow.Length > 0 Then currentRow.Insert(0, Item(i, 0).ToString.Replace(vbCrLf, " ") & vbTab)
-            ' A row whose text ends up empty is left out, for example a collapsed row with nothing
-            ' selected in a one-column box.
-            If currentRow.Length = 0 Then Continue For
+            ' A row whose text ends up empty and that has no selected cell is left out, for example a
+            ' collapsed row with nothing selected in a one-column box. A selected empty cell keeps its
+            ' empty line.
+            If currentRow.Length = 0 AndAlso Not rowHasSelection Then Continue For
             clipboardData.AppendLine(currentRow.ToString)
         Next
 

@@ -113,4 +113,26 @@ Public Class MenusTests
         End Try
     End Sub
 
+    ' RENVEVIAGrid.vb: Copy of a selection that is one empty cell, clicked as the mouse gives it,
+    ' puts an empty line on the clipboard (its empty text threw).
+    <Test>
+    Public Sub CopyOfOneEmptyGridCellSucceeds()
+        StartBehindLicenceCheck()
+        Using Host As New Form
+            Dim Grid As New RENVEVIAGrid With {.Dock = DockStyle.Fill}
+            Host.Controls.Add(Grid)
+            Grid.Rows = 3 : Grid.Cols = 3
+            Grid.FixedRows = 1 : Grid.FixedCols = 1
+            Host.Show()
+            Dim Cell As Drawing.Rectangle = Grid.GetCellRect(1, 1, False)
+            Dim Click As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 2, Cell.Y + 2, 0)
+            Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(RENVEVIAGrid).GetMethod("OnMouseDown", Flags).Invoke(Grid, {Click})
+            GetType(RENVEVIAGrid).GetMethod("OnMouseUp", Flags).Invoke(Grid, {Click})
+            Clipboard.SetText("before")
+            Grid.CopySelection()
+            Assert.That(Clipboard.GetText(), [Is].EqualTo(Environment.NewLine))
+        End Using
+    End Sub
+
 End Class
