@@ -1007,8 +1007,22 @@ ErrHandler:
             ErrFlag = 0
             Try
                 ' Find returning -1 means not found, and any other result counts as found. A file
-                ' number that was never opened throws, which ends here as ErrFlag 1.
-                ErrFlag = AFTFiles(FileNum).Find(ToUpperAFT(Heading), AllowPartialMatch)
+                ' number that was never opened throws, which ends here as ErrFlag 1. The headings of an
+                ' encrypted file are not in Headers, so its lines are decrypted as GetEncryptLine does
+                ' and compared the way Find compares them.
+                If IsEncryptFile Then
+                    ErrFlag = -1
+                    For i As Integer = 0 To AFTFiles(FileNum).Lines.Length - 1
+                        Dim TestLine As String = ToUpperAFT(Crypt("D", GetKey(1), AFTFiles(FileNum).Lines(i))).Trim
+                        If TestLine = ToUpperAFT(Heading).Trim OrElse (AllowPartialMatch AndAlso TestLine.StartsWith("[") AndAlso TestLine.StartsWith(ToUpperAFT(Heading))) Then
+                            AFTFiles(FileNum).CurrentLine = i
+                            ErrFlag = i
+                            Exit For
+                        End If
+                    Next
+                Else
+                    ErrFlag = AFTFiles(FileNum).Find(ToUpperAFT(Heading), AllowPartialMatch)
+                End If
                 If ErrFlag = -1 Then
                     ErrFlag = 1
                 Else

@@ -284,4 +284,20 @@ Public Class ModelFileTests
         Assert.That(Kept(1).isLinkValid, [Is].True)
     End Sub
 
+    ' ModelFileRead_Mod.vb: the new section loader, told the file is encrypted, finds a heading of
+    ' an encrypted file and loads the data under it (the plain heading was sought among the
+    ' encrypted lines).
+    <Test>
+    Public Sub EncryptedFileHeadingFoundByTheNewLoader()
+        Dim FilePath As String = Path.Combine(mFolder, "encrypted.dat")
+        File.WriteAllLines(FilePath, {"[COST SETTINGS]", "Currency = Dollar", "[OTHER]"}.Select(Function(L) Crypt("E", GetKey(1), L)))
+        Dim FileNum As Integer = FreeFile()
+        Assert.That(NewFileOpen(FileNum, FilePath), [Is].Empty)
+        Dim NumLines As Integer, Found As Boolean
+        NEWLoadHeadingData(FileNum, "[COST SETTINGS]", NumLines, False, True, Found)
+        AFTFiles.Remove(FileNum)
+        Assert.That(Found, [Is].True)
+        Assert.That(NumLines, [Is].EqualTo(1))
+    End Sub
+
 End Class
