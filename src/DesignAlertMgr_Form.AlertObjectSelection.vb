@@ -541,11 +541,13 @@ Partial Friend Class DesignAlertMgr_Form
             End Select
             For I = 0 To NewParentCtrl.RENVEVIAList.Count - 1  'go through list of pipes in the table on the screen
                 PipeOrJctNUmber = NewParentCtrl.RENVEVIAList(I).Value
-                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
-                If LST_ShowPipesJcts.GetItemChecked(I) = True Then
-                    NewParentCtrl.SetItemChecked(NewI, True)
+                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in this form
+                ' The dialog's row I takes the check of the same object in this list (row NewI); an
+                ' object this list does not show (NewI below 0) starts unchecked.
+                If NewI >= 0 AndAlso LST_ShowPipesJcts.GetItemChecked(NewI) = True Then
+                    NewParentCtrl.SetItemChecked(I, True)
                 Else
-                    NewParentCtrl.SetItemChecked(NewI, False)
+                    NewParentCtrl.SetItemChecked(I, False)
                 End If
             Next
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -558,9 +560,11 @@ Partial Friend Class DesignAlertMgr_Form
             For I = 0 To NewParentCtrl.RENVEVIAList.Count - 1
                 PipeOrJctNUmber = NewParentCtrl.RENVEVIAList(I).Value
                 ' Rows are matched by object number, not by position, so the two lists may order
-                ' objects differently.
-                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
-                If NewParentCtrl.GetItemChecked(I) = True Then
+                ' objects differently. An object this list does not show (NewI below 0, as when
+                ' only the selected objects are displayed) is passed over.
+                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in this form
+                If NewI < 0 Then
+                ElseIf NewParentCtrl.GetItemChecked(I) = True Then
                     LST_ShowPipesJcts.SetItemChecked(NewI, True)
                 Else
                     LST_ShowPipesJcts.SetItemChecked(NewI, False)

@@ -208,4 +208,45 @@ Public Class FormsTests
         Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
     End Sub
 
+    ' Tools > Design Alerts: a new alert on P2 of three pipes, its list showing the selected
+    ' pipes only (P2 alone), opens Select Special with P2 checked and no other pipe, and the
+    ' dialog's OK leaves P2 checked in the list.
+    <Test>
+    Public Sub DesignAlertSelectSpecialStartsFromTheListedSelection()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        For Tag As Integer = 1 To 4
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, 100 * Tag, 200), [Is].Empty)
+        Next
+        For Tag As Integer = 1 To 3
+            Assert.That(Api.AFTAPIAddPipe(Tag, Tag, Tag + 1), [Is].Empty)
+        Next
+        Dim CheckedInDialog As New List(Of Integer), CheckedAfter As New List(Of Integer)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+            Function(F As Form)
+                Dim Special = TryCast(F, SelectSpecial_Form)
+                If Special IsNot Nothing Then
+                    CheckedInDialog.AddRange(Special.LST_ShowPipes.CheckedItems.Cast(Of AFTListItem)().Select(Function(I) I.Value))
+                    Special.BTN_OK.PerformClick()
+                    Return True
+                End If
+                Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                If Manager Is Nothing Then Return False
+                With Manager
+                    .BTN_CreateDesignAlert.PerformClick()
+                    .LST_ShowPipesJcts.SetItemChecked(.LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeIndexFromTag(2)), True)
+                    .OPT_DisplayPipes_Selected.Checked = True
+                    AnswerNested(Sub() .BTN_SelectSpecialPipes.PerformClick())
+                    CheckedAfter.AddRange(.LST_ShowPipesJcts.CheckedItems.Cast(Of AFTListItem)().Select(Function(I) I.Value))
+                    AnswerNested(Sub() .BTN_Cancel.PerformClick())
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(CheckedInDialog, [Is].EqualTo({PipeIndexFromTag(2)}))
+        Assert.That(CheckedAfter, [Is].EqualTo({PipeIndexFromTag(2)}))
+    End Sub
+
 End Class
