@@ -350,10 +350,12 @@ PROC_ERR:
             For JctNdx = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
                 IdentNum = .LST_ShowJcts.RENVEVIAList.Item(JctNdx).Value
                 Ndx = LST_ShowJcts.RENVEVIAListGetIndex(IdentNum)
-                If LST_ShowJcts.GetItemChecked(JctNdx) Then
-                    .LST_ShowJcts.SetItemChecked(Ndx, True)
+                ' As for pipes, the lists are matched by Value; a junction missing from this
+                ' form's list (Ndx below 0) starts unchecked.
+                If Ndx >= 0 AndAlso LST_ShowJcts.GetItemChecked(Ndx) Then
+                    .LST_ShowJcts.SetItemChecked(JctNdx, True)
                 Else
-                    .LST_ShowJcts.SetItemChecked(Ndx, False)
+                    .LST_ShowJcts.SetItemChecked(JctNdx, False)
                 End If
             Next JctNdx
         End With
@@ -371,12 +373,14 @@ PROC_ERR:
                 IdentNum = .LST_ShowJcts.RENVEVIAList.Item(JctNdx).Value
                 Ndx = LST_ShowJcts.RENVEVIAListGetIndex(IdentNum)
                 If .LST_ShowJcts.GetItemChecked(JctNdx) Then
-                    LST_ShowJcts.SetItemChecked(Ndx, True)
+                    ' A junction this list does not show (Ndx below 0) has no row to check, but
+                    ' the group still follows the dialog.
+                    If Ndx >= 0 Then LST_ShowJcts.SetItemChecked(Ndx, True)
                     ' As for pipes, the current group is updated directly. Rows with Value 0 are
                     ' skipped.
                     If mvarCurrentGroup > 0 And IdentNum > 0 Then WkspGroups(mvarCurrentGroup).AddJct(JctObj(IdentNum).Number)
                 Else
-                    LST_ShowJcts.SetItemChecked(Ndx, False)
+                    If Ndx >= 0 Then LST_ShowJcts.SetItemChecked(Ndx, False)
                     If mvarCurrentGroup > 0 And IdentNum > 0 Then WkspGroups(mvarCurrentGroup).RemoveJct(JctObj(IdentNum).Number, False)
                 End If
             Next JctNdx
