@@ -429,7 +429,7 @@ PROC_ERR:
         LST_ShowPipes.Visible = False
 
         With ssPipes
-            For PipeNdx = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+            For PipeNdx = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
                 IdentNum = LST_ShowPipes.RENVEVIAList.Item(PipeNdx).Value
                 Ndx = .LST_ShowPipes.RENVEVIAListGetIndex(IdentNum)
                 ' A pipe missing from the other list is unchecked here.
