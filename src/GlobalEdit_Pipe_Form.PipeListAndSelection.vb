@@ -276,7 +276,8 @@ Partial Class GlobalEdit_Pipe_Form
             For ii = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
                 psArray = .LST_ShowPipes.RENVEVIAList(ii).Value
                 psIndex = LST_Pipes.RENVEVIAListGetIndex(psArray)
-                If LST_Pipes.GetItemChecked(psIndex) = True Then
+                ' A pipe this list does not show (psIndex below 0) stays unchecked.
+                If psIndex >= 0 AndAlso LST_Pipes.GetItemChecked(psIndex) = True Then
                     .LST_ShowPipes.SetItemChecked(ii, True)
                 End If
 
@@ -297,7 +298,9 @@ Partial Class GlobalEdit_Pipe_Form
             For ii = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
                 psArray = .LST_ShowPipes.RENVEVIAList(ii).Value
                 psIndex = LST_Pipes.RENVEVIAListGetIndex(psArray)
-                If .LST_ShowPipes.GetItemChecked(ii) = True Then
+                ' A pipe this list does not show (psIndex below 0) is passed over.
+                If psIndex < 0 Then
+                ElseIf .LST_ShowPipes.GetItemChecked(ii) = True Then
                     LST_Pipes.SetItemChecked(psIndex, True)
                 Else
                     LST_Pipes.SetItemChecked(psIndex, False)

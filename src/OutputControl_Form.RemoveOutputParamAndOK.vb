@@ -434,7 +434,8 @@ Partial Friend Class OutputControl_Form
             For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
                 k = .LST_ShowJcts.RENVEVIAList(i).Value
                 j = LST_ShowJcts.RENVEVIAListGetIndex(k)
-                If LST_ShowJcts.GetItemChecked(j) = True Then
+                ' A junction this list does not show (j below 0) starts unchecked.
+                If j >= 0 AndAlso LST_ShowJcts.GetItemChecked(j) = True Then
                     .LST_ShowJcts.SetItemChecked(i, True)
                 Else
                     .LST_ShowJcts.SetItemChecked(i, False)
@@ -457,11 +458,13 @@ Partial Friend Class OutputControl_Form
             'now transfer all selectspecial info backto this form
             LST_ShowJcts.Visible = False
             ' Items are matched through their Value and AFTListGetIndex, not by position, when
-            ' copying checks back from the dialog.
+            ' copying checks back from the dialog. A junction this list does not show (j below 0)
+            ' is passed over.
             For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
                 k = .LST_ShowJcts.RENVEVIAList(i).Value
                 j = LST_ShowJcts.RENVEVIAListGetIndex(k)
-                If .LST_ShowJcts.GetItemChecked(i) = True Then
+                If j < 0 Then
+                ElseIf .LST_ShowJcts.GetItemChecked(i) = True Then
                     LST_ShowJcts.SetItemChecked(j, True)
                 Else
                     LST_ShowJcts.SetItemChecked(j, False)
