@@ -70,9 +70,10 @@ Partial Friend Class MDI_Form
 
 		FORMMenus.tb_Optimization_ColorLinks.Checked = MenuItemr.Checked
 
-		' The clicked item's UserData is recorded so the next click can tell whether the same
-		' group was chosen again.
-		previousGroupColored = MenuItemr.UserData
+		' The group now colored is recorded so the next click can tell whether the same group was
+		' chosen again. A clear or an off toggle records 0, so the next pick of any group colors
+		' again.
+		previousGroupColored = GroupIndex
 	End Sub
 	Friend Sub MNU_ViewColorDR(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 

@@ -515,4 +515,22 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' MDI_Form.OptionsAndViewMenus.vb: the Color Common Size Groups entry of a group colors its
+    ' pipes, a second click on it clears the coloring, and a third colors them again.
+    <Test>
+    Public Sub ThirdClickOnACommonSizeGroupColorsItAgain()
+        NewAirModel()
+        Assert.That(ComponentData.WkspGroups.AddGroup("CSG3", Group_Cls.grouptypeEnum.grouptypeCommonSize))
+        Dim Group As Integer = ComponentData.WkspGroups.GetGroupNameIndex("CSG3", Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        RefreshPipeColorsMenu()
+        Dim Modes As New List(Of Integer)
+        For Click As Integer = 1 To 3
+            FORMMenus.tb_Optimization_ColorLinks.CommandLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().
+                Select(Function(L) CType(L.Item, AFTBarButtonItem)).Single(Function(I) CInt(I.UserData) = Group).PerformClick()
+            Modes.Add(WorkspacePipeLinkColorMode)
+        Next
+        Assert.That(Modes, [Is].EqualTo({Group, 0, Group}))
+        NewModelClearingOutput()
+    End Sub
+
 End Class
