@@ -1433,7 +1433,7 @@ NextNode:
 
         If OpenTransFile() Then
             SteadyIndex = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, (PipeObj(PipeIndex).Number))
-            Return PipeObj(SteadyIndex).LaminarOrNonNewtonianCorrectionWasApplied
+            Return PipeObj(PipeIndex).LaminarOrNonNewtonianCorrectionWasApplied
         Else
             Return False
         End If
@@ -1878,7 +1878,7 @@ NextNode:
 
         If OpenTransFile() Then
             SteadyIndex = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypeJct, (JctObj(JctIndex).Number))
-            Return JctObj(SteadyIndex).LaminarOrNonNewtonianCorrectionWasApplied
+            Return JctObj(JctIndex).LaminarOrNonNewtonianCorrectionWasApplied
         Else
             Return False
         End If
