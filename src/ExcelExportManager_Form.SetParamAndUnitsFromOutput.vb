@@ -83,6 +83,10 @@ Partial Friend Class ExcelExportManager_Form
             Case ComponentData.objtypesEnum.objtypeSizingSizingTable
                 DisplayOrderArray = ComponentData.OutputData.DisplayOrderPipeOpt
                 TempList = SizingTableParameterList
+            Case ComponentData.objtypesEnum.objtypePipeTransient, ComponentData.objtypesEnum.objtypePipeTransientMaxMin
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderPipeTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.PipeTransOutputParams, TempList)
 
             Case ComponentData.objtypesEnum.objtypeSizingPipeDesignReq
                 ' For design requirement grids the clicked column itself is the parameter ID.

@@ -318,6 +318,32 @@ Public Class ImportExportTests
         End Using
     End Sub
 
+    ' Tools > Excel Export Manager, a cell of the output window's transient max/min grid added as a
+    ' single value (AddFromGrid's SetParamAndUnitsFromOutput for that grid's object type): the new
+    ' row is filled without an error (a null reference, the grid's column layout never being taken).
+    <Test>
+    Public Sub ExcelExportRowFromTransientMaxMinGridIsFilled()
+        StartProgram()
+        NewModel()
+        Dim Failure As Exception = Nothing
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_tools_ExcelExportManager.PerformClick(),
+            Function(F As Form)
+                Dim M = TryCast(F, ExcelExportManager_Form)
+                If M Is Nothing Then Return False
+                Try
+                    M.GRD_ExportObjs.Rows = M.GRD_ExportObjs.Rows + 1
+                    Dim Grid As New RENVEVIAGrid With {.MouseDownCol = 1, .MouseDownRow = 1}
+                    GetType(ExcelExportManager_Form).GetMethod("SetParamAndUnitsFromOutput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M, {Grid, ComponentData.objtypesEnum.objtypePipeTransientMaxMin})
+                Catch Ex As TargetInvocationException
+                    Failure = Ex.InnerException
+                End Try
+                M.Close()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Failure, [Is].Null)
+    End Sub
+
     ' The cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
     ' exports a pipe cost template: New library on an engineering library (a small one of the
     ' test's, picked with the selector's Browse button), a material picked in its tree, Export
