@@ -817,7 +817,8 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
                                 xlSheet = CType(ht(ExcelSheetName), Excel.Worksheet)
                             Else
 
-
+                                ' A series that failed after its lookup left xlSheet set; clear it.
+                                xlSheet = Nothing
                                 For Each sheet As Excel.Worksheet In xlBooktarget.Sheets
                                     If sheet.Name = ExcelSheetName Then
                                         xlSheet = sheet

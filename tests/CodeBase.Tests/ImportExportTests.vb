@@ -344,6 +344,39 @@ Public Class ImportExportTests
         Assert.That(Failure, [Is].Null)
     End Sub
 
+    ' Graph list, a folder's multi-scenario pump/system window, Excel export (its Export): the
+    ' first checked series has a bad cell reference and fails; the second names sheet "Second",
+    ' not yet in the new workbook. Its points go to a new sheet "Second" (they went to Sheet1, the
+    ' sheet the failed series had left, which was also kept as "Second").
+    <Test>
+    Public Sub MultiScenarioExcelExportAfterFailedSeriesMakesItsSheet()
+        StartProgram()
+        Dim Book As String = Path.Combine(mFolder, "multi scenario.xlsx")
+        Dim Sep As String = Convert.ToChar(&H13)
+        Dim G As New Graph_Cls
+        G.ScenarioData.ScenarioFullPath = "Base"
+        G.ScenarioData.Series.Add(New CGraphDataSeries(String.Join(Sep, {"Bad", "1", "", "0|1|2|False", "True", "Sheet1", "not a cell"})))
+        G.ScenarioData.Series.Add(New CGraphDataSeries(String.Join(Sep, {"Good", "4", "", "0|1|2|False" & Convert.ToChar(&H12) & "1|3|4|False", "True", "Second", "B2"})))
+        Dim Exported As Boolean
+        Dim Log = RunWithDialogs(Sub()
+                                     Using W As New GraphMultiScenarioPumpVsSys_Form
+                                         W.SeriesList.Add(G)
+                                         W.Show()
+                                         W.txtWorkbook.Text = Book
+                                         W.chkHeaders.Checked = False
+                                         Exported = W.Export()
+                                         W.Close()
+                                     End Using
+                                 End Sub)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Exported, [Is].True)
+        Using Wb As New XLWorkbook(Book)
+            Assert.That(Wb.Worksheets.Select(Function(S) S.Name).ToArray(), Has.Member("Second"))
+            Assert.That(Wb.Worksheet("Second").Cell("C3").GetDouble(), [Is].EqualTo(4))
+            Assert.That(Wb.Worksheet("Sheet1").Cell("B2").IsEmpty(), [Is].True)
+        End Using
+    End Sub
+
     ' The cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
     ' exports a pipe cost template: New library on an engineering library (a small one of the
     ' test's, picked with the selector's Browse button), a material picked in its tree, Export
