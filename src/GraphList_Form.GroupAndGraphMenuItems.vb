@@ -133,7 +133,7 @@ Partial Friend Class GraphList_Form
 
         ' Nothing is applied when no layout is stored or when the graph count differs from the
         ' count saved with the layout.
-        If gLayout = "" Or glCount <> lst_Current.SelectedNode.Nodes.Count Then Exit Sub
+        If gLayout = "" Or glCount <> currentnode.Nodes.Count Then Exit Sub
 
         CType(FormGraphTabber.TabbedView1.ActiveDocument.Control, GraphTiler_UC).setLayout(gLayout)
 
