@@ -932,7 +932,7 @@ Partial Friend Class GraphData_Form
                     For Each item As String In DataGraphSet.List1
                         ' This loop has no per-item Try. An object that can't be checked
                         ' leaves through the outer Catch and skips the rest of the tab.
-                        chklst_XTSObjects.SetItemChecked(chklst_XTSObjects.RENVEVIAListGetIndex(item), True)
+                        chklst_XTSObjects.SetItemChecked(chklst_XTSObjects.RENVEVIAListGetIndex(CInt(item)), True)
                     Next
 
                     'Determine Times

@@ -273,4 +273,59 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
+    ' A transient run (XTS, as above) of J1 100 psia -> P1 (1000 ft) -> J2 90 psia, 0 to 4 s in
+    ' steps of 1 s; then, on Graph Results' XTS page, P1 with a user-specified time range of 1 to
+    ' 3 s is saved (GraphParamsSave), the page is changed (P1 unticked, 0 to 4 s), and the saved
+    ' graph is loaded back (GraphParamsLoad, as the Graph List loads a saved graph). Returns P1's
+    ' tick and the time range after the load.
+    Private Function XTSGraphSavedAndLoadedBack() As String
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        SetTransientTimes("4", "1")
+        RunToCompletion("TransientTimeRange")
+        Dim Shown As String = Nothing
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ComponentData.objtypesEnum.objtypePipeTransient)
+                                         Dim P1 As Integer = .chklst_XTSObjects.RENVEVIAListGetIndex(1)
+                                         Dim OldRange = {.txt_XTSTimeRangeStart.Text, .txt_XTSTimeRangeStop.Text}, OldAll = .opt_XTSTimeRange_AllTimes.Checked
+                                         .chklst_XTSObjects.SetItemChecked(P1, True)
+                                         .opt_XTSTimeRange_UserSpecified.Checked = True
+                                         .txt_XTSTimeRangeStart.Text = "1"
+                                         .txt_XTSTimeRangeStop.Text = "3"
+                                         Dim Saved As String = .GraphParamsSave()
+                                         .chklst_XTSObjects.SetItemChecked(P1, False)
+                                         .txt_XTSTimeRangeStart.Text = "0"
+                                         .txt_XTSTimeRangeStop.Text = "4"
+                                         .GraphParamsLoad(Saved)
+                                         Shown = "P1 " & .chklst_XTSObjects.GetItemChecked(P1) & ", " & .txt_XTSTimeRangeStart.Text & " to " & .txt_XTSTimeRangeStop.Text
+                                         .chklst_XTSObjects.SetItemChecked(P1, False)
+                                         ' Later tests see the page's boxes as they were.
+                                         .txt_XTSTimeRangeStart.Text = OldRange(0)
+                                         .txt_XTSTimeRangeStop.Text = OldRange(1)
+                                         If OldAll Then .opt_XTSTimeRange_AllTimes.Checked = True
+                                     End With
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Return Shown
+    End Function
+
+    ' A saved XTS graph loaded back (above) ticks its pipe again (the saved object number was
+    ' looked up as an item name, not found, and the load stopped there).
+    <Test>
+    Public Sub XTSGraphLoadTicksItsObjects()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Assert.That(XTSGraphSavedAndLoadedBack(), Does.StartWith("P1 True,"))
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
 End Class
