@@ -941,8 +941,8 @@ Partial Friend Class GraphData_Form
                     Else
                         opt_XTSTimeRange_UserSpecified.Checked = True
                     End If
-                    txt_PvSFlowStart.Text = DataGraphSet.FlowRateStart
-                    txt_PvSFlowEnd.Text = DataGraphSet.FlowRateEnd
+                    txt_XTSTimeRangeStart.Text = DataGraphSet.FlowRateStart
+                    txt_XTSTimeRangeStop.Text = DataGraphSet.FlowRateEnd
 
                     cmb_XTSParameterFilter.SelectedIndex = DataGraphSet.ParameterFilter
                     ' The filter handler fills the Y parameter list for the restored filter

@@ -328,4 +328,17 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
+    ' A saved XTS graph loaded back (above) shows its user-specified time range, 1 to 3 s, again
+    ' (the times went into the pump vs. system page's flow boxes; the XTS boxes kept 0 to 4 s).
+    <Test>
+    Public Sub XTSGraphLoadRestoresItsUserTimeRange()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Assert.That(XTSGraphSavedAndLoadedBack(), Does.EndWith(", 1 to 3"))
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
 End Class
