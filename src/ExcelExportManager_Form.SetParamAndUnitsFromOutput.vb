@@ -87,6 +87,30 @@ Partial Friend Class ExcelExportManager_Form
                 DisplayOrderArray = ComponentData.OutputData.DisplayOrderPipeTrans
                 TempList = New List(Of ExcelExportParameterInformation)
                 LoadParametersIntoLocalList(ComponentData.PipeTransOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeJctTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderJctTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.JctTransOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypePumpTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderPumpTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.PumpTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeValveTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderValveTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.ValveTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeHexTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderHexTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.HexTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeTankTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderTankTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.TankTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeSlurryTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderSlurryTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.SlurryTransOutputParams, TempList)
 
             Case ComponentData.objtypesEnum.objtypeSizingPipeDesignReq
                 ' For design requirement grids the clicked column itself is the parameter ID.

@@ -318,11 +318,10 @@ Public Class ImportExportTests
         End Using
     End Sub
 
-    ' Tools > Excel Export Manager, a cell of the output window's transient max/min grid added as a
-    ' single value (AddFromGrid's SetParamAndUnitsFromOutput for that grid's object type): the new
-    ' row is filled without an error (a null reference, the grid's column layout never being taken).
-    <Test>
-    Public Sub ExcelExportRowFromTransientMaxMinGridIsFilled()
+    ' Tools > Excel Export Manager, a cell of an output grid of the given object type added as a
+    ' single value (AddFromGrid's SetParamAndUnitsFromOutput for that grid's object type); returns
+    ' the error it raised, if any.
+    Private Shared Function ExportRowFromGridError(ByVal ObjType As ComponentData.objtypesEnum) As Exception
         StartProgram()
         NewModel()
         Dim Failure As Exception = Nothing
@@ -333,7 +332,7 @@ Public Class ImportExportTests
                 Try
                     M.GRD_ExportObjs.Rows = M.GRD_ExportObjs.Rows + 1
                     Dim Grid As New RENVEVIAGrid With {.MouseDownCol = 1, .MouseDownRow = 1}
-                    GetType(ExcelExportManager_Form).GetMethod("SetParamAndUnitsFromOutput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M, {Grid, ComponentData.objtypesEnum.objtypePipeTransientMaxMin})
+                    GetType(ExcelExportManager_Form).GetMethod("SetParamAndUnitsFromOutput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M, {Grid, ObjType})
                 Catch Ex As TargetInvocationException
                     Failure = Ex.InnerException
                 End Try
@@ -341,7 +340,21 @@ Public Class ImportExportTests
                 Return True
             End Function)
         Assert.That(Log.Failure, [Is].Null)
-        Assert.That(Failure, [Is].Null)
+        Return Failure
+    End Function
+
+    ' The transient max/min grid (above): the new row is filled without an error (a null
+    ' reference, the grid's column layout never being taken).
+    <Test>
+    Public Sub ExcelExportRowFromTransientMaxMinGridIsFilled()
+        Assert.That(ExportRowFromGridError(ComponentData.objtypesEnum.objtypePipeTransientMaxMin), [Is].Null)
+    End Sub
+
+    ' The junction transient grid (above): the new row is filled without an error (a null
+    ' reference, as for the max/min grid).
+    <Test>
+    Public Sub ExcelExportRowFromJunctionTransientGridIsFilled()
+        Assert.That(ExportRowFromGridError(ComponentData.objtypesEnum.objtypeJctTransient), [Is].Null)
     End Sub
 
     ' Graph list, a folder's multi-scenario pump/system window, Excel export (its Export): the
