@@ -160,7 +160,7 @@ Partial Friend Class GraphData_Form
                         ' Per-item Try: a valve that can't be checked is skipped without
                         ' stopping the rest of the list.
                         Try
-                            chklst_PvSControlValves.SetItemChecked(chklst_PvSControlValves.RENVEVIAListGetIndex(item), True)
+                            chklst_PvSControlValves.SetItemChecked(chklst_PvSControlValves.RENVEVIAListGetIndex(CInt(item)), True)
                         Catch ex As Exception
 
                         End Try
@@ -417,7 +417,7 @@ Partial Friend Class GraphData_Form
                         ' Each saved junction is selected in the source list and added by
                         ' calling the Add button handler, the same path as a user click. An
                         ' item not found sets SelectedIndex to -1 before the handler runs.
-                        lst_TransientJunctionsSelect.SelectedIndex = lst_TransientJunctionsSelect.RENVEVIAListGetIndex(item)
+                        lst_TransientJunctionsSelect.SelectedIndex = lst_TransientJunctionsSelect.RENVEVIAListGetIndex(CInt(item))
 
                         BTN_AddJunction_Click(Nothing, Nothing)
                     Next
@@ -575,7 +575,7 @@ Partial Friend Class GraphData_Form
                     Dim s1 As Boolean = False
                     For Each item As String In DataGraphSet.List1
                         Try
-                            Dim idx As Integer = chklst_ProfilePipes.RENVEVIAListGetIndex(item)
+                            Dim idx As Integer = chklst_ProfilePipes.RENVEVIAListGetIndex(CInt(item))
                             If idx = -1 Then
                                 s1 = True
                             Else
@@ -599,7 +599,7 @@ Partial Friend Class GraphData_Form
 
                         For Each item As String In DataGraphSet.List1
                             Try
-                                chklst_ProfilePipes.SetItemChecked(chklst_ProfilePipes.RENVEVIAListGetIndex(item), True)
+                                chklst_ProfilePipes.SetItemChecked(chklst_ProfilePipes.RENVEVIAListGetIndex(CInt(item)), True)
                             Catch ex As Exception
 
                             End Try
@@ -765,7 +765,7 @@ Partial Friend Class GraphData_Form
 
                     For Each item As String In DataGraphSet.List1
                         Try
-                            chklst_GradelinePipes.SetItemChecked(chklst_GradelinePipes.RENVEVIAListGetIndex(item), True)
+                            chklst_GradelinePipes.SetItemChecked(chklst_GradelinePipes.RENVEVIAListGetIndex(CInt(item)), True)
                         Catch ex As Exception
 
                         End Try
@@ -794,7 +794,7 @@ Partial Friend Class GraphData_Form
                     For Each item As String In DataGraphSet.Parameters
                         ' Parameters that can't be found or checked are skipped one at a time.
                         Try
-                            chklst_GradelineParameters.SetItemChecked(chklst_GradelineParameters.RENVEVIAListGetIndex(item), True)
+                            chklst_GradelineParameters.SetItemChecked(chklst_GradelineParameters.RENVEVIAListGetIndex(CInt(item)), True)
                         Catch ex As Exception
 
                         End Try
@@ -878,7 +878,7 @@ Partial Friend Class GraphData_Form
                     Next
                     For Each item As String In DataGraphSet.List1
                         Try
-                            chklst_SolutionsComponents.SetItemChecked(chklst_SolutionsComponents.RENVEVIAListGetIndex(item), True)
+                            chklst_SolutionsComponents.SetItemChecked(chklst_SolutionsComponents.RENVEVIAListGetIndex(CInt(item)), True)
                         Catch ex As Exception
 
                         End Try
@@ -895,8 +895,8 @@ Partial Friend Class GraphData_Form
                         Try
                             ' Each found parameter is also made the selected item, so the last
                             ' one found ends up selected.
-                            chklst_SolutionsParameters.SetItemChecked(chklst_SolutionsParameters.RENVEVIAListGetIndex(item), True)
-                            chklst_SolutionsParameters.SelectedIndex = chklst_SolutionsParameters.RENVEVIAListGetIndex(item)
+                            chklst_SolutionsParameters.SetItemChecked(chklst_SolutionsParameters.RENVEVIAListGetIndex(CInt(item)), True)
+                            chklst_SolutionsParameters.SelectedIndex = chklst_SolutionsParameters.RENVEVIAListGetIndex(CInt(item))
                         Catch ex As Exception
 
                         End Try
@@ -1004,11 +1004,11 @@ Partial Friend Class GraphData_Form
                     For Each item As String In DataGraphSet.List1
                         ' Only the first List1 item, the flow parameter, and the first
                         ' Parameters item, the pressure parameter, are used.
-                        cmb_SlurryFlowParameter.SelectedIndex = cmb_SlurryFlowParameter.RENVEVIAListGetIndex(item)
+                        cmb_SlurryFlowParameter.SelectedIndex = cmb_SlurryFlowParameter.RENVEVIAListGetIndex(CInt(item))
                         Exit For
                     Next
                     For Each item As String In DataGraphSet.Parameters
-                        cmb_SlurryPressureParameter.SelectedIndex = cmb_SlurryPressureParameter.RENVEVIAListGetIndex(item)
+                        cmb_SlurryPressureParameter.SelectedIndex = cmb_SlurryPressureParameter.RENVEVIAListGetIndex(CInt(item))
                         Exit For
                     Next
 

@@ -350,6 +350,30 @@ Public Class SteadyRunTests
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Pressure Stagnation Inlet"), [Is].EqualTo(90.0).Within(0.5).Percent)
     End Sub
 
+    ' Graph Results' Profile page: P1 checked, the graph saved (GraphParamsSave), P1 unchecked and
+    ' the saved graph loaded back (GraphParamsLoad, as the Graph List loads a saved graph) has P1
+    ' checked again (the saved pipe number was looked up as an item name and not found).
+    <Test>
+    Public Sub ProfileGraphLoadChecksItsPipes()
+        RunOnePipeAirModel()
+        Dim Checked As Boolean
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_Profile
+                                         .chklst_ProfilePipes.SetItemChecked(0, True)
+                                         Dim Saved As String = .GraphParamsSave()
+                                         .chklst_ProfilePipes.SetItemChecked(0, False)
+                                         .GraphParamsLoad(Saved)
+                                         Checked = .chklst_ProfilePipes.GetItemChecked(0)
+                                         .chklst_ProfilePipes.SetItemChecked(0, False)
+                                     End With
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Checked, [Is].True, "P1 checked after the load")
+    End Sub
+
     ' Graph Results plots the static pressure along the pipe, and only that (no maximum or minimum series).
     <Test>
     Public Sub ProfileGraphPlotsThePressureAlongThePipe()
