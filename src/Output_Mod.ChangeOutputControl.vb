@@ -649,12 +649,12 @@ Partial Module Output_Mod
             End With
 
             ' NOTE: The following 3 params are only pipe optimization params
-            ComponentData.PipeOutputParams(169).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
-            ComponentData.PipeOutputParams(170).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
+            ComponentData.PipeOutputParams(169).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
+            ComponentData.PipeOutputParams(170).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
             ' Parameter 171 also switches its transient archiving: always archived while sizing is
             ' on, never archived when it is off.
             With ComponentData.PipeOutputParams(171)
-                .DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
+                .DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
                 .ArchiveTransient = archivelevelEnum.archivelevelAlways
             End With
         Else
@@ -717,12 +717,12 @@ Partial Module Output_Mod
             End With
 
             ' NOTE: The following 3 params are only pipe optimization params
-            ComponentData.PipeOutputParams(169).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
-            ComponentData.PipeOutputParams(170).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
+            ComponentData.PipeOutputParams(169).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
+            ComponentData.PipeOutputParams(170).DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
             With ComponentData.PipeOutputParams(171)
-                .DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusDefault
+                .DisplayStatus = OutputParameter.DisplayStatusEnum.displaystatusInactive
                 ' Counterpart of archivelevelAlways in the sizing branch. All three parameters
-                ' return to the default display status here.
+                ' are made inactive here.
                 .ArchiveTransient = archivelevelEnum.archivelevelNever
             End With
         End If

@@ -533,4 +533,21 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' The pipe's original size, schedule and cost outputs hold the values from before sizing: they
+    ' are made active while automated sizing is used (as the module window updates them once
+    ' sizing is turned on) and inactive when it is turned off.
+    <Test>
+    Public Sub OriginalSizeOutputsAreActiveOnlyWhileSizingIsUsed()
+        Dim Originals As Integer() = {PipeOutputParameters.OUT_PIPE_ORIG_SIZE, PipeOutputParameters.OUT_PIPE_ORIG_SCH, PipeOutputParameters.OUT_PIPE_ORIG_COST}
+        UpdateOutputParamsForANS()
+        Dim WhileUsed As List(Of Integer) = Originals.Select(Function(i) ComponentData.PipeOutputParams(i).DisplayStatus).ToList()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeUnavailable
+        UpdateOutputParamsForANS()
+        Dim WhenOff As List(Of Integer) = Originals.Select(Function(i) ComponentData.PipeOutputParams(i).DisplayStatus).ToList()
+        Dim Active As Integer = OutputParameter.DisplayStatusEnum.displaystatusDefault
+        Dim Inactive As Integer = OutputParameter.DisplayStatusEnum.displaystatusInactive
+        Assert.That(WhileUsed, [Is].EqualTo({Active, Active, Active}), "while sizing is used")
+        Assert.That(WhenOff, [Is].EqualTo({Inactive, Inactive, Inactive}), "when sizing is off")
+    End Sub
+
 End Class
