@@ -214,7 +214,13 @@ Partial Module Optimization_Mod
 
                                         ' LossObjPad appears twice here, indenting fitting lines
                                         ' by 40 spaces below the material line.
-                                        NoCostInfo(NumberOfNoCostPipes) = LossObjPad & LossObjPad & "Fitting Loss: " & ComponentData.AddLossMgr.AddLossItem(LossIndex).GetDisplayName(eVisibleName.eCost, False) & " - " & NoCostText
+                                        ' When LossIndex is not positive, the line omits the
+                                        ' fitting display name.
+                                        If LossIndex > 0 Then
+                                            NoCostInfo(NumberOfNoCostPipes) = LossObjPad & LossObjPad & "Fitting Loss: " & ComponentData.AddLossMgr.AddLossItem(LossIndex).GetDisplayName(eVisibleName.eCost, False) & " - " & NoCostText
+                                        Else
+                                            NoCostInfo(NumberOfNoCostPipes) = LossObjPad & LossObjPad & "Fitting Loss: " & NoCostText
+                                        End If
                                     End If
                                 End If
                             Next v
@@ -247,7 +253,7 @@ Partial Module Optimization_Mod
                                             ReDim Preserve NoCostInfo(NumberOfNoCostPipes)
                                         End If
                                         LossIndex = PipeObj(ListIndex).AddLossObj.LossIndex(v)
-                                        NoCostInfo(NumberOfNoCostPipes) = LossObjPad & " Fitting Loss: " & ComponentData.AddLossMgr.AddLossItem(LossIndex).GetDisplayName(eVisibleName.eCost, False) & " - " & NoCostText
+                                        If LossIndex > 0 Then NoCostInfo(NumberOfNoCostPipes) = LossObjPad & " Fitting Loss: " & ComponentData.AddLossMgr.AddLossItem(LossIndex).GetDisplayName(eVisibleName.eCost, False) & " - " & NoCostText
                                         ' When LossIndex is not positive, the line omits the
                                         ' fitting display name.
                                         If LossIndex > 0 Then
