@@ -83,6 +83,34 @@ Partial Friend Class ExcelExportManager_Form
             Case ComponentData.objtypesEnum.objtypeSizingSizingTable
                 DisplayOrderArray = ComponentData.OutputData.DisplayOrderPipeOpt
                 TempList = SizingTableParameterList
+            Case ComponentData.objtypesEnum.objtypePipeTransient, ComponentData.objtypesEnum.objtypePipeTransientMaxMin
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderPipeTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.PipeTransOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeJctTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderJctTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.JctTransOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypePumpTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderPumpTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.PumpTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeValveTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderValveTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.ValveTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeHexTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderHexTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.HexTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeTankTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderTankTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.TankTransSumOutputParams, TempList)
+            Case ComponentData.objtypesEnum.objtypeSlurryTransient
+                DisplayOrderArray = ComponentData.OutputData.DisplayOrderSlurryTrans
+                TempList = New List(Of ExcelExportParameterInformation)
+                LoadParametersIntoLocalList(ComponentData.SlurryTransOutputParams, TempList)
 
             Case ComponentData.objtypesEnum.objtypeSizingPipeDesignReq
                 ' For design requirement grids the clicked column itself is the parameter ID.

@@ -318,6 +318,78 @@ Public Class ImportExportTests
         End Using
     End Sub
 
+    ' Tools > Excel Export Manager, a cell of an output grid of the given object type added as a
+    ' single value (AddFromGrid's SetParamAndUnitsFromOutput for that grid's object type); returns
+    ' the error it raised, if any.
+    Private Shared Function ExportRowFromGridError(ByVal ObjType As ComponentData.objtypesEnum) As Exception
+        StartProgram()
+        NewModel()
+        Dim Failure As Exception = Nothing
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_tools_ExcelExportManager.PerformClick(),
+            Function(F As Form)
+                Dim M = TryCast(F, ExcelExportManager_Form)
+                If M Is Nothing Then Return False
+                Try
+                    M.GRD_ExportObjs.Rows = M.GRD_ExportObjs.Rows + 1
+                    Dim Grid As New RENVEVIAGrid With {.MouseDownCol = 1, .MouseDownRow = 1}
+                    GetType(ExcelExportManager_Form).GetMethod("SetParamAndUnitsFromOutput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M, {Grid, ObjType})
+                Catch Ex As TargetInvocationException
+                    Failure = Ex.InnerException
+                End Try
+                M.Close()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Return Failure
+    End Function
+
+    ' The transient max/min grid (above): the new row is filled without an error (a null
+    ' reference, the grid's column layout never being taken).
+    <Test>
+    Public Sub ExcelExportRowFromTransientMaxMinGridIsFilled()
+        Assert.That(ExportRowFromGridError(ComponentData.objtypesEnum.objtypePipeTransientMaxMin), [Is].Null)
+    End Sub
+
+    ' The junction transient grid (above): the new row is filled without an error (a null
+    ' reference, as for the max/min grid).
+    <Test>
+    Public Sub ExcelExportRowFromJunctionTransientGridIsFilled()
+        Assert.That(ExportRowFromGridError(ComponentData.objtypesEnum.objtypeJctTransient), [Is].Null)
+    End Sub
+
+    ' Graph list, a folder's multi-scenario pump/system window, Excel export (its Export): the
+    ' first checked series has a bad cell reference and fails; the second names sheet "Second",
+    ' not yet in the new workbook. Its points go to a new sheet "Second" (they went to Sheet1, the
+    ' sheet the failed series had left, which was also kept as "Second").
+    <Test>
+    Public Sub MultiScenarioExcelExportAfterFailedSeriesMakesItsSheet()
+        StartProgram()
+        Dim Book As String = Path.Combine(mFolder, "multi scenario.xlsx")
+        Dim Sep As String = Convert.ToChar(&H13)
+        Dim G As New Graph_Cls
+        G.ScenarioData.ScenarioFullPath = "Base"
+        G.ScenarioData.Series.Add(New CGraphDataSeries(String.Join(Sep, {"Bad", "1", "", "0|1|2|False", "True", "Sheet1", "not a cell"})))
+        G.ScenarioData.Series.Add(New CGraphDataSeries(String.Join(Sep, {"Good", "4", "", "0|1|2|False" & Convert.ToChar(&H12) & "1|3|4|False", "True", "Second", "B2"})))
+        Dim Exported As Boolean
+        Dim Log = RunWithDialogs(Sub()
+                                     Using W As New GraphMultiScenarioPumpVsSys_Form
+                                         W.SeriesList.Add(G)
+                                         W.Show()
+                                         W.txtWorkbook.Text = Book
+                                         W.chkHeaders.Checked = False
+                                         Exported = W.Export()
+                                         W.Close()
+                                     End Using
+                                 End Sub)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Exported, [Is].True)
+        Using Wb As New XLWorkbook(Book)
+            Assert.That(Wb.Worksheets.Select(Function(S) S.Name).ToArray(), Has.Member("Second"))
+            Assert.That(Wb.Worksheet("Second").Cell("C3").GetDouble(), [Is].EqualTo(4))
+            Assert.That(Wb.Worksheet("Sheet1").Cell("B2").IsEmpty(), [Is].True)
+        End Using
+    End Sub
+
     ' The cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
     ' exports a pipe cost template: New library on an engineering library (a small one of the
     ' test's, picked with the selector's Browse button), a material picked in its tree, Export

@@ -83,6 +83,33 @@ Public Class NetworkRunTests
         Assert.That(OutputValue(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
     End Sub
 
+    ' J1 100 psia -> P1 (2000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia, and P3 (100 ft) drawn
+    ' from J2 to J4 at 99 psia, so that P3's flow runs against its drawing (negative) and is larger
+    ' than P1's. A colour map of mass flow shown as absolute values (Graphics.ColorMapInfo.vb,
+    ' RefreshMaxMinValues) starts at 0, so P1's smaller flow falls in a band (it started at P3's
+    ' magnitude).
+    <Test>
+    Public Sub AbsoluteColorMapOfFlowsBothWaysStartsAtZero()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 200), [Is].Empty)
+        AddAssignedPressure(Api, 3, 700, 100, "90")
+        AddAssignedPressure(Api, 4, 700, 300, "99")
+        AddPipe(Api, 1, 1, 2, "2000")
+        AddPipe(Api, 2, 2, 3, "500")
+        AddPipe(Api, 3, 2, 4, "100")
+        Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+        RunToCompletion("AbsoluteColorMap")
+        Dim P1 = OutputValue(Api.AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+        Dim P3 = OutputValue(Api.AFTAPIGetPipeOutputValue(3, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+        Assert.That(P3, [Is].LessThan(-Math.Abs(P1)), "P3's lbm/s against its drawing, beyond P1's")
+        Dim Map As New Graphics.ColorMapInfo With {.Group = ComponentData.OutputParamGroupEnum.paramGroupPipe, .Units = "lbm/sec", .DisplayAbsValue = True,
+            .ParamID = AFTAPIParameters.APIParamPipeOutputEquivalentInternalId(AFTAPIParameters.APIParamPipeOutput.MassFlowRate)}
+        Map.RefreshMaxMinValues()
+        Assert.That(Map.Min, [Is].EqualTo(0), "lbm/s at the map's low end")
+        Assert.That(Map.Max, [Is].GreaterThanOrEqualTo(Math.Abs(P3)), "lbm/s at the map's high end")
+    End Sub
+
     ' A transient run (the XTS module; the test stands in for the module check-out) of
     ' J1 100 psia -> P1 -> valve J2 (Cv 500), closing from 2 s to 4 s to 2 % of its Cv -> P2 -> J3
     ' 90 psia, 0 to 4 s in steps of 1 s; the pressure at the valve, graphed against time on Graph
@@ -241,6 +268,74 @@ Public Class NetworkRunTests
             Assert.That(Log.Failure, [Is].Null)
             Assert.That(Log.Messages, [Is].Empty)
             Assert.That(Range, [Is].EqualTo("0 to 3"), "seconds")
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
+    ' A transient run (XTS, as above) of J1 100 psia -> P1 (1000 ft) -> J2 90 psia, 0 to 4 s in
+    ' steps of 1 s; then, on Graph Results' XTS page, P1 with a user-specified time range of 1 to
+    ' 3 s is saved (GraphParamsSave), the page is changed (P1 unticked, 0 to 4 s), and the saved
+    ' graph is loaded back (GraphParamsLoad, as the Graph List loads a saved graph). Returns P1's
+    ' tick and the time range after the load.
+    Private Function XTSGraphSavedAndLoadedBack() As String
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        SetTransientTimes("4", "1")
+        RunToCompletion("TransientTimeRange")
+        Dim Shown As String = Nothing
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ComponentData.objtypesEnum.objtypePipeTransient)
+                                         Dim P1 As Integer = .chklst_XTSObjects.RENVEVIAListGetIndex(1)
+                                         Dim OldRange = {.txt_XTSTimeRangeStart.Text, .txt_XTSTimeRangeStop.Text}, OldAll = .opt_XTSTimeRange_AllTimes.Checked
+                                         .chklst_XTSObjects.SetItemChecked(P1, True)
+                                         .opt_XTSTimeRange_UserSpecified.Checked = True
+                                         .txt_XTSTimeRangeStart.Text = "1"
+                                         .txt_XTSTimeRangeStop.Text = "3"
+                                         Dim Saved As String = .GraphParamsSave()
+                                         .chklst_XTSObjects.SetItemChecked(P1, False)
+                                         .txt_XTSTimeRangeStart.Text = "0"
+                                         .txt_XTSTimeRangeStop.Text = "4"
+                                         .GraphParamsLoad(Saved)
+                                         Shown = "P1 " & .chklst_XTSObjects.GetItemChecked(P1) & ", " & .txt_XTSTimeRangeStart.Text & " to " & .txt_XTSTimeRangeStop.Text
+                                         .chklst_XTSObjects.SetItemChecked(P1, False)
+                                         ' Later tests see the page's boxes as they were.
+                                         .txt_XTSTimeRangeStart.Text = OldRange(0)
+                                         .txt_XTSTimeRangeStop.Text = OldRange(1)
+                                         If OldAll Then .opt_XTSTimeRange_AllTimes.Checked = True
+                                     End With
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Return Shown
+    End Function
+
+    ' A saved XTS graph loaded back (above) ticks its pipe again (the saved object number was
+    ' looked up as an item name, not found, and the load stopped there).
+    <Test>
+    Public Sub XTSGraphLoadTicksItsObjects()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Assert.That(XTSGraphSavedAndLoadedBack(), Does.StartWith("P1 True,"))
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
+    ' A saved XTS graph loaded back (above) shows its user-specified time range, 1 to 3 s, again
+    ' (the times went into the pump vs. system page's flow boxes; the XTS boxes kept 0 to 4 s).
+    <Test>
+    Public Sub XTSGraphLoadRestoresItsUserTimeRange()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Assert.That(XTSGraphSavedAndLoadedBack(), Does.EndWith(", 1 to 3"))
         Finally
             XTSEnabled = OldXTS
         End Try

@@ -515,4 +515,39 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' MDI_Form.OptionsAndViewMenus.vb: the Color Common Size Groups entry of a group colors its
+    ' pipes, a second click on it clears the coloring, and a third colors them again.
+    <Test>
+    Public Sub ThirdClickOnACommonSizeGroupColorsItAgain()
+        NewAirModel()
+        Assert.That(ComponentData.WkspGroups.AddGroup("CSG3", Group_Cls.grouptypeEnum.grouptypeCommonSize))
+        Dim Group As Integer = ComponentData.WkspGroups.GetGroupNameIndex("CSG3", Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        RefreshPipeColorsMenu()
+        Dim Modes As New List(Of Integer)
+        For Click As Integer = 1 To 3
+            FORMMenus.tb_Optimization_ColorLinks.CommandLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().
+                Select(Function(L) CType(L.Item, AFTBarButtonItem)).Single(Function(I) CInt(I.UserData) = Group).PerformClick()
+            Modes.Add(WorkspacePipeLinkColorMode)
+        Next
+        Assert.That(Modes, [Is].EqualTo({Group, 0, Group}))
+        NewModelClearingOutput()
+    End Sub
+
+    ' The pipe's original size, schedule and cost outputs hold the values from before sizing: they
+    ' are made active while automated sizing is used (as the module window updates them once
+    ' sizing is turned on) and inactive when it is turned off.
+    <Test>
+    Public Sub OriginalSizeOutputsAreActiveOnlyWhileSizingIsUsed()
+        Dim Originals As Integer() = {PipeOutputParameters.OUT_PIPE_ORIG_SIZE, PipeOutputParameters.OUT_PIPE_ORIG_SCH, PipeOutputParameters.OUT_PIPE_ORIG_COST}
+        UpdateOutputParamsForANS()
+        Dim WhileUsed As List(Of Integer) = Originals.Select(Function(i) ComponentData.PipeOutputParams(i).DisplayStatus).ToList()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeUnavailable
+        UpdateOutputParamsForANS()
+        Dim WhenOff As List(Of Integer) = Originals.Select(Function(i) ComponentData.PipeOutputParams(i).DisplayStatus).ToList()
+        Dim Active As Integer = OutputParameter.DisplayStatusEnum.displaystatusDefault
+        Dim Inactive As Integer = OutputParameter.DisplayStatusEnum.displaystatusInactive
+        Assert.That(WhileUsed, [Is].EqualTo({Active, Active, Active}), "while sizing is used")
+        Assert.That(WhenOff, [Is].EqualTo({Inactive, Inactive, Inactive}), "when sizing is off")
+    End Sub
+
 End Class
