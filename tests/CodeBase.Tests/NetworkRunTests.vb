@@ -316,26 +316,17 @@ Public Class NetworkRunTests
     End Function
 
     ' A saved XTS graph loaded back (above) ticks its pipe again (the saved object number was
-    ' looked up as an item name, not found, and the load stopped there).
+    ' looked up as an item name, not found, and the load stopped there) and shows its
+    ' user-specified time range, 1 to 3 s, again (the times went into the pump vs. system page's
+    ' flow boxes; the XTS boxes kept 0 to 4 s).
     <Test>
-    Public Sub XTSGraphLoadTicksItsObjects()
+    Public Sub XTSGraphLoadRestoresItsObjectsAndUserTimeRange()
         Dim OldXTS = XTSEnabled
         XTSEnabled = True
         Try
-            Assert.That(XTSGraphSavedAndLoadedBack(), Does.StartWith("P1 True,"))
-        Finally
-            XTSEnabled = OldXTS
-        End Try
-    End Sub
-
-    ' A saved XTS graph loaded back (above) shows its user-specified time range, 1 to 3 s, again
-    ' (the times went into the pump vs. system page's flow boxes; the XTS boxes kept 0 to 4 s).
-    <Test>
-    Public Sub XTSGraphLoadRestoresItsUserTimeRange()
-        Dim OldXTS = XTSEnabled
-        XTSEnabled = True
-        Try
-            Assert.That(XTSGraphSavedAndLoadedBack(), Does.EndWith(", 1 to 3"))
+            Dim Shown As String = XTSGraphSavedAndLoadedBack()
+            Assert.That(Shown, Does.StartWith("P1 True,"))
+            Assert.That(Shown, Does.EndWith(", 1 to 3"))
         Finally
             XTSEnabled = OldXTS
         End Try
