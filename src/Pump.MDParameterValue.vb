@@ -280,7 +280,7 @@ Partial Friend Class Pump
                                 compDataSet.CurveType = curvefittypeEnums.curvefittypePolynomial
                                 Return New Tuple(Of String, RawDataSet)(tempStr, compDataSet)
                             End If
-                        ElseIf .CurveFitType = PumpCurveFitTypeEnum.XYData Then
+                        ElseIf .NPSHCurveFitType = PumpCurveFitTypeEnum.XYData Then
                             Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return "Undefined"
@@ -327,7 +327,7 @@ Partial Friend Class Pump
                                 compDataSet.CurveType = curvefittypeEnums.curvefittypePolynomial
                                 Return New Tuple(Of String, RawDataSet)(tempStr, compDataSet)
                             End If
-                        ElseIf .CurveFitType = PumpCurveFitTypeEnum.XYData Then
+                        ElseIf .EffCurveFitType = PumpCurveFitTypeEnum.XYData Then
                             Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return "Undefined"

@@ -331,6 +331,30 @@ Public Class EnumNumbersTests
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
+    ' A curve pump's NPSH and efficiency curves of XY data, its head curve of coefficients: the property
+    ' editor gets each one's own table (Pump.MDParameterValue.vb read the head curve's fit type for both).
+    <Test>
+    Public Sub PumpCurvesOfXYDataBesideHeadCoefficientsGiveTheirTable()
+        StartBehindLicenceCheck()
+        Dim Index = BuildTwoPipeModel(JunctionTypeEnum.PUMP)
+        Dim Key = ComponentData.RawDataManager.GetNextRawDataRef()
+        ComponentData.RawDataManager.CreateRawDataSet(Key)
+        With JctObj(Index).JPump
+            .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve
+            .AddPumpConfig()
+            .CurrentConfig = .NumConfigs
+            .PumpConfig(.CurrentConfig).RawDataFileName = Key
+            .PumpConfig(.CurrentConfig).CurveFitType = PumpCurveFitTypeEnum.Coefficients
+            .PumpConfig(.CurrentConfig).NPSHCurveFitType = PumpCurveFitTypeEnum.XYData
+            .PumpConfig(.CurrentConfig).EffCurveFitType = PumpCurveFitTypeEnum.XYData
+        End With
+        For Each ID In {eModelDataIDs.NPSHCurveFitConsts, eModelDataIDs.EffCurveFitConsts}
+            Dim Value = JctObj(Index).GetMDParameterValue(ID, JunctionTypeEnum.PUMP)
+            Assert.That(Value, [Is].InstanceOf(Of Tuple(Of String, RawDataSet)), ID.ToString())
+            Assert.That(CType(Value, Tuple(Of String, RawDataSet)).Item1, [Is].EqualTo("XY-Data"))
+        Next
+    End Sub
+
     ' The Model Data grid's check valve row gives each header column one cell (CheckValve.ModelDataGridFill.vb,
     ' FillJctTypeMDGrid, under the columns of CheckValve.ModelDataGridHeaders.vb, LoadJctTypeMDHeader): the swing
     ' check group (139) with its angles set or unset, and the same group for a valve of another
