@@ -67,8 +67,9 @@ Partial Module AFTGraphFunctions
                 End If
 
             Case paramValEnum.paramValMin, paramValEnum.paramValMax
-                ' value already set in GetProfileGraphParameterValuesForScenario routine
+                ' The extreme over all the file's time steps at this section's axial point.
                 Dim MaxMin As GlobalDeclarations.MaxMinEnum = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.MaxFlag, GlobalDeclarations.MaxMinEnum.MinFlag)
+                result = GlobalDeclarations.TransOutFile.GetMaxMinAxialPointValue(FilePipeIndex, ParamID, PipeSection, MaxMin, True, 0, -1, -1, -1, "None", True)
         End Select
 
         ' Values at or below the special output flag are treated as missing and become NaN.
