@@ -2461,11 +2461,11 @@ Friend Class RawDataSet
     End Sub
 
 
-    'Sets up the Cv solver array - negative y values become zero and zero y values are marked invalid
+    'Sets up the Cv solver array - negative y values become zero, zero y values are marked invalid and positive K values become 1/sqrt(K)
     Public Sub SetupArraysInCvUnits(ByRef PipeIndex As Integer)
         If EXE_Mode Then On Error Resume Next
-        ' ReDim without Preserve starts every entry at 0 on each call. Only negative and zero
-        ' raw values are written below.
+        ' ReDim without Preserve starts every entry at 0 on each call. Every raw value sets its
+        ' entry below.
         ReDim mvarYSolverCv(mvarNumYGroups, mvarNumDataPoints)
         Dim j As Integer, i As Integer
 
@@ -2474,7 +2474,9 @@ Friend Class RawDataSet
                 If mvarYValue(j, i) < 0 Then
                     mvarYSolverCv(j, i) = 0
                 ElseIf mvarYValue(j, i) > 0 Then
-                    'Positive values are left as they are
+                    ' Cv goes as 1/sqrt(K): K 4 gives 0.5. GetInterpolatedXValueFromY scales the
+                    ' demand the same way.
+                    mvarYSolverCv(j, i) = CSng(1.0 / Math.Sqrt(mvarYValue(j, i)))
                 Else
                     ' A zero raw y becomes 1.0E+10, the same value GetInterpolatedXValueFromY
                     ' uses for a zero demand.

@@ -134,4 +134,18 @@ Public Class ValveRunTests
         Assert.That(J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.LossFactorK, ""), [Is].EqualTo(2.284).Within(0.5).Percent)
     End Sub
 
+    ' A valve's K table read back by value, as an event's start time is (Solver3.GetEventStartTime),
+    ' after its Cv set-up (JunctionCommon.InitialSolverData.vb): K 2 at 10 s and K 8 at 20 s put K 8
+    ' at 20 s.
+    <Test>
+    Public Sub ValveKTableIsReadBackByItsK()
+        StartBehindLicenceCheck()
+        Dim Table As New RawDataSet
+        Table.AddXYData(10.0F, 2.0F)
+        Table.AddXYData(20.0F, 8.0F)
+        Table.SetupArraysInSolverUnits()
+        Table.SetupArraysInCvUnits(1)
+        Assert.That(Table.GetInterpolatedXValueFromY(8.0F, 1, True, 0, True), [Is].EqualTo(20).Within(0.01))
+    End Sub
+
 End Class
