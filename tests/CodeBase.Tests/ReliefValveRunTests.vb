@@ -54,4 +54,19 @@ Public Class ReliefValveRunTests
         Assert.That(OutputValue(Api.AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia")), [Is].EqualTo(98.2).Within(0.5).Percent)
     End Sub
 
+    ' The window opens with the empty blowdown box marked as wanted; typing 90 under the 95 set
+    ' pressure clears the mark there and then.
+    <Test>
+    Public Sub TypedBlowdownClearsItsMark()
+        Api = ModelWithJunction(JunctionTypeEnum.RELIEF_VALVE, "90")
+        Dim Marked As Boolean
+        Dim Log As DialogLog = Nothing
+        EnterJunctionWindow(Of ReliefValve_Form)(Sub(F)
+                                                     TypeInto(F.TXT_Pressure, "95")
+                                                     TypeInto(F.TXT_BlowdownPressure, "90")
+                                                     Marked = Not ControlDefined(F.TXT_BlowdownPressure)
+                                                 End Sub, Log)
+        Assert.That(Marked, [Is].False, "blowdown box still marked")
+    End Sub
+
 End Class
