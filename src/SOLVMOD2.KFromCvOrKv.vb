@@ -698,10 +698,13 @@ L18:
             Ch_factor = F_Ratio
         End If
 
+        ' The expansion factor below needs the downstream pressure, so ret first holds it as
+        ' given with no expansion factor.
+        ret = CommonNumbers.Sqrt(P1 ^ 2.0# - T1 / Rho * (mdot * 3600.0# / (Cv * LM * Ch_factor)) ^ 2.0#)
         If Rev >= 1000.0F And Rev < 10000.0F Then
             Dim ReFraction As Double = (Rev - 1000.0F) / 9000.0F
             Dim XtTerm As Double = 1.0# - (P1 - ret) / P1 / (3.0# * Fg * XT)
-            Dim Blend As Double = ReFraction * (XtTerm - CommonNumbers.Sqrt(1.0# - (P1 - ret) / 2.0#))
+            Dim Blend As Double = ReFraction * (XtTerm - CommonNumbers.Sqrt(1.0# - (P1 - ret) / ret))
             ExpFactor = Blend + CommonNumbers.Sqrt(1.0# - (P1 - ret) / ret)
         ElseIf Rev < 1000.0F Then
             ExpFactor = CommonNumbers.Sqrt(1.0# - (P1 - ret) / ret)
