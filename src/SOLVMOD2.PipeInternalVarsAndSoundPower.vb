@@ -103,7 +103,7 @@ Partial Module SOLVMOD2
                 Next Num
                 ' Area
             Case 15
-                If ConvertUnits Then CF = Convert_From_FPS(Units)
+                If ConvertUnits Then CF = Convert_From_Feet_Squared(Units)
                 For Num = 1 To NumSections + 1
                     TempArray(Num) = CF * InternalPipeResults(PipeIndex, Num - 1).A
                 Next Num
