@@ -572,8 +572,8 @@ Partial Friend Class Scenario
                     Section = ReplaceStringWithString(Section, "10", "20")
                     Section = ReplaceStringWithString(Section, "11", "21")
                     Section = ReplaceStringWithString(Section, ",9", ",19")
-                    ' Substring(0, 2) raises when the value is shorter than two characters.
-                    If Section.Substring(0, 2) = "9," Then Section = "19," & Section.Substring(2)
+                    ' A leading 9, alone or before a comma, becomes 19.
+                    If Section = "9" OrElse Section.StartsWith("9,") Then Section = "1" & Section
 
                     mvarOutputData.Item(ThisLeftStr) = Section
                 End If

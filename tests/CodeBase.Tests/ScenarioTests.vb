@@ -182,4 +182,27 @@ Public Class ScenarioTests
         End Using
     End Sub
 
+    ' Scenario.ReadFluidsDBAndOutput.vb: the hex summary order of a version-3 file of this
+    ' program holding the one code 9 is read as 19, as a 9 in a longer list is (Substring(0, 2)
+    ' raised on it and it stayed 9).
+    <Test>
+    Public Sub OldHexSummaryOrderOfTheOneCodeNineIsRenumbered()
+        StartBehindLicenceCheck()
+        Dim OldFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".aro")
+        IO.File.WriteAllLines(OldFile, {"[OUTPUT -- SCENARIO #2 -- Old]", "Hex Summary Order= 9", "[END]"})
+        Dim Read As New Scenario With {.Name = "Old"}
+        Dim Num As Integer = 2, App As appNumbers = CType(GetAppNumber(), appNumbers), Ver As Single = 3, ErrLocation As String = ""
+        Dim FileNum As Integer = FreeFile()
+        Assert.That(NewFileOpen(FileNum, OldFile), [Is].Empty)
+        Try
+            Read.ReadScenarioOutput(FileNum, Num, App, Ver, ErrLocation)
+        Finally
+            AFTFiles.Remove(FileNum)
+        End Try
+        Using Written As New IO.StreamWriter(OldFile)
+            Read.WriteScenarioOutput(Written, Num)
+        End Using
+        Assert.That(IO.File.ReadAllLines(OldFile), Does.Contain("HEX SUMMARY ORDER= 19"))
+    End Sub
+
 End Class
