@@ -627,12 +627,14 @@ Partial Class SizingCostAssignments_UC
         Dim i As Integer
         Dim GroupType As grouptypeEnum
 
-        ' Only pipes and pumps assign a group type here.
+        ' Only pipes, pumps and control valves assign a group type here.
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
                 GroupType = grouptypeEnum.grouptypeCommonSize
             Case sizecostTypeEnum.sizecostPumps
                 GroupType = grouptypeEnum.grouptypeMaxCostPumpMaterial
+            Case sizecostTypeEnum.sizecostCVs
+                GroupType = grouptypeEnum.grouptypeMaxCostCVMaterial
         End Select
 
         With mRenameGroup

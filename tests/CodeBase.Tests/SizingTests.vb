@@ -550,4 +550,34 @@ Public Class SizingTests
         Assert.That(WhenOff, [Is].EqualTo({Inactive, Inactive, Inactive}), "when sizing is off")
     End Sub
 
+    ' SizingCostAssignments_UC.GridClickAndSelection.vb: on the Control Valves tab, Edit Grouping's
+    ' rename and delete lists hold the control valves' max cost groups (they held the general groups).
+    <Test>
+    Public Sub ControlValveGroupingListsTheirMaxCostGroups()
+        ModelWithJunction(JunctionTypeEnum.CONTROL_VALVE, "90")
+        Assert.That(ComponentData.WkspGroups.AddGroup("General", Group_Cls.grouptypeEnum.grouptypeGeneral) And
+                    ComponentData.WkspGroups.AddGroup("CV MCG", Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial))
+        Dim Lists As New List(Of String())
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_Sizing.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Obj_Monetary.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizeCostAssignments)
+                                     Dim Assignments = CType(ShownPage(), SizingCostAssignments_UC)
+                                     With CType(Assignments.Controls.Find("TBS_SizeCostAssignmentsType", True)(0), TabControl)
+                                         .SelectedTab = .TabPages("TAB_ControlValves")
+                                     End With
+                                     GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Assignments.BTN_EditGrouping, {EventArgs.Empty})
+                                     For Each Menu In {Assignments.mRenameGroup, Assignments.mDeleteGroup}
+                                         Lists.Add(Menu.DropDownItems.Cast(Of ToolStripItem).Select(Function(I) I.Text).ToArray())
+                                     Next
+                                     Assignments.mEditGrouping.Close()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Lists, [Is].EqualTo({({"CV MCG"}), ({"CV MCG"})}))
+        NewModelClearingOutput()
+    End Sub
+
 End Class
