@@ -1495,7 +1495,7 @@ Partial Module SolveMod
 												TempArray(TempValveIndex) = .JReliefValve.XtSolver
 										End Select
 									Case JunctionTypeEnum.THREE_WAY_VALVE
-										TempArray(TempValveIndex) = .JReliefValve.XtSolver
+										TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 								End Select
 							End If
 						End With
