@@ -437,7 +437,8 @@ Partial Module SolveMod
                     End If
                 Next
             Case 13 'OUTPUTARRAY_ACCUMULATEDENERGY
-                If ConvertUnits Then UnitMultiplier = Convert_From_Btu_p_s(Units)
+                ' The total is kept in Btu (heat rate in Btu/s times seconds).
+                If ConvertUnits Then UnitMultiplier = Convert_From_kW_hr(Units) * Convert_To_kW_hr("Btu")
                 For I = StartIndex To EndIndex
                     GetHexSumJctIndexOrValueFromOutFile(Index, I, RowHexIndex, OutType, TimeStep, NeedOutput, JctIndex, Value)
                     If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then

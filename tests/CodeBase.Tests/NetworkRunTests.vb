@@ -332,4 +332,38 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
+    ' A transient run (XTS) of J1 100 psia -> P1 (500 ft) -> J2, a heat exchanger (K 1, heat rate
+    ' 10 Btu/s) -> P2 (500 ft) -> J3 90 psia, 0 to 2 s in steps of 1 s: the heat exchanger's
+    ' accumulated energy, a total, reads in kJ, an energy unit, with no unit window (it was scaled
+    ' by the heat-rate factors, which know no energy unit and open the unit conversion window).
+    <Test>
+    Public Sub HeatExchangerAccumulatedEnergyTakesEnergyUnits()
+        Api = NewAirModel()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            AddAssignedPressure(Api, 1, 100, 200, "100")
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.HEAT_EXCH, 2, 400, 200), [Is].Empty)
+            AddAssignedPressure(Api, 3, 700, 200, "90")
+            AddPipe(Api, 1, 1, 2, "500")
+            AddPipe(Api, 2, 2, 3, "500")
+            Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+            Assert.That(Api.AFTAPISetHeatExchangerValue(2, AFTAPIParameters.APIParamJunctionHeatExchangerInput.LossValue, "1"), Does.Contain("<error>None</error>"))
+            Assert.That(Api.AFTAPISetHeatExchangerValue(2, AFTAPIParameters.APIParamJunctionHeatExchangerInput.HeatRate, "10", "Btu/s"), Does.Contain("<error>None</error>"))
+            SetTransientTimes("2", "1")
+            RunToCompletion("TransientHeatExchanger")
+            Dim Result As String = Nothing
+            Dim Log = RunWithDialogs(Sub() Result = Api.AFTAPIGetHeatExchangerOutputValue(2, AFTAPIParameters.APIParamJunctionHeatExchangerOutput.EnergyAcc, "kJ"),
+                                     Function(F As Form)
+                                         If Not TypeOf F Is General_RadioButtons_Form Then Return False
+                                         F.Close()
+                                         Return True
+                                     End Function)
+            Assert.That(Log.Shown.OfType(Of General_RadioButtons_Form), [Is].Empty, "a unit conversion window")
+            Assert.That(Result, Does.Contain("<units>kJ</units>").And.Contain("<error>None</error>"))
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
 End Class
