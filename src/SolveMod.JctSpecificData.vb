@@ -473,8 +473,9 @@ Partial Module SolveMod
                                 ' AppName is cleared again before the second call.
                                 AppName = ""
                                 ' Otherwise a fixed head is set only when the application number
-                                ' equals AutoDetectCount. In any other case nothing is set here.
-                                If (GetAppNumber(AppName) = AutoDetectCount) Then
+                                ' is 20, the number Pump.JctPropertiesOK checks for this pump type. In
+                                ' any other case nothing is set here.
+                                If (GetAppNumber(AppName) = 20) Then
                                     JctConstant(JctNum, 0) = .DesignFlowHead * .NumberSeriesPumps
                                 End If
                             End If

@@ -138,7 +138,7 @@ Partial Module SolveMod
                                 If GetAppNumber() = AppEnum.applVisualHammer Then
                                     TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Reciprocating Pump")
                                 Else
-                                    If GetAppNumber() = AutoDetectCount Then 'reciciprocating compressor
+                                    If GetAppNumber() = 20 Then 'reciciprocating compressor
                                         TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Reciprocating Compressor")
                                     End If
                                 End If
