@@ -256,8 +256,8 @@ Partial Friend Class Pipe_Form
                     For I = 1 To .NumDiscreteSizes
                         addflag = False
                         If (Me.CMB_Size.Text = .DiscreteSizeList(I).MSize) Then
-                            For J = 0 To Me.CMB_Size.RENVEVIAList.Count - 1
-                                If (Me.CMB_Type.Text = .DiscreteSizeList(I).MType) Then
+                            For J = 0 To Me.CMB_Type.RENVEVIAList.Count - 1
+                                If (Me.CMB_Type.RENVEVIAList(J).Name = .DiscreteSizeList(I).MType) Then
                                     addflag = True
                                     Exit For
                                 End If
