@@ -43,21 +43,20 @@ Partial Friend Class Pipe_Form
             InsulationsCustom = False
         End If
         With CMB_InsulationDataSource
-            ' The previous choice is restored by its position in the rebuilt list, not by its
-            ' value, so the order of the AFTListAdd calls in every branch below matters.
-            Dim selectindex As Integer = If(.SelectedItem Is Nothing, -1, .RENVEVIAListGetIndex(.RENVEVIAListSelectedValue))
+            ' The previous choice is restored by its value, when the rebuilt list still offers it.
+            Dim selectvalue As Integer = If(.SelectedItem Is Nothing, -1, .RENVEVIAListSelectedValue)
             .BindStart()
-            ' User Entered is always offered and always last. When nothing was chosen before, the
-            ' library is preferred over the custom library, and User Entered is picked only when
-            ' neither has data.
+            ' User Entered is always offered and always last. When nothing was chosen before, or the
+            ' choice is no longer offered, the library is preferred over the custom library, and
+            ' User Entered is picked only when neither has data.
             If (InsulationsDefined = True And InsulationsCustom = True) Then
                 .RENVEVIAListAdd(KSourceText(1), eInsulationDataSource.From_Library)
                 .RENVEVIAListAdd(KSourceText(2), eInsulationDataSource.From_Custom_Library)
                 .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
-                If selectindex <> -1 Then
-                    .SelectedItem = .RENVEVIAList(selectindex)
+                If .RENVEVIAListGetIndex(selectvalue) <> -1 Then
+                    .RENVEVIAListSetSelectedItem(selectvalue, True)
                 Else
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
@@ -66,8 +65,8 @@ Partial Friend Class Pipe_Form
                 .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
-                If selectindex <> -1 Then
-                    .SelectedItem = .RENVEVIAList(selectindex)
+                If .RENVEVIAListGetIndex(selectvalue) <> -1 Then
+                    .RENVEVIAListSetSelectedItem(selectvalue, True)
                 Else
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
@@ -76,16 +75,16 @@ Partial Friend Class Pipe_Form
                 .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
-                If selectindex <> -1 Then
-                    .SelectedItem = .RENVEVIAList(selectindex)
+                If .RENVEVIAListGetIndex(selectvalue) <> -1 Then
+                    .RENVEVIAListSetSelectedItem(selectvalue, True)
                 Else
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Custom_Library, True)
                 End If
             Else
                 .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
-                If selectindex <> -1 Then
-                    .SelectedItem = .RENVEVIAList(selectindex)
+                If .RENVEVIAListGetIndex(selectvalue) <> -1 Then
+                    .RENVEVIAListSetSelectedItem(selectvalue, True)
                 Else
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.User_Entered, True)
                 End If
