@@ -34,7 +34,7 @@ Partial Friend Class Pipe_Form
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowCounter, EquivLengthColumnsEnum.equivLengthColumnAdjustedValue) = "Equivalent Length" & vbCrLf & "(Adjusted)"
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowCounter, EquivLengthColumnsEnum.equivLengthColumnTotalAdjustedValue) = "Equivalent Length" & vbCrLf & "(Adjusted, Total)"
 
-            ' Elbow rows are 1 to 3, the tee is row 4 and valves are rows 5 to 6. Row 0 holds the
+            ' Elbow rows are 1 to 3, the tee is row 4 and valves are rows 5 to 7. Row 0 holds the
             ' headers written above.
             For A = 0 To 2
                 RowCounter = RowCounter + 1 'Increment Row Counter
@@ -54,7 +54,7 @@ Partial Friend Class Pipe_Form
                 .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, RowCounter, EquivLengthColumnsEnum.equivLengthColumnLossType) = System.Drawing.Color.LightGreen
             Next
 
-            For C = 0 To 1
+            For C = 0 To 2
                 RowCounter = RowCounter + 1 'Increment Row Counter
                 .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowCounter, EquivLengthColumnsEnum.equivLengthColumnLossType) = Junction_Mod.EquivLengthLossTypeText_Valves(C)
                 .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpValue, RowCounter, EquivLengthColumnsEnum.equivLengthColumnQuantity) = C
@@ -74,7 +74,7 @@ Partial Friend Class Pipe_Form
             .ColAlignment(2) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             .ColAlignment(3) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             .ColAlignment(4) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
-            ' Rows 1 to 7 are exactly the 3 elbow, 1 tee and 2 valve rows filled above, and
+            ' Rows 1 to 7 are exactly the 3 elbow, 1 tee and 3 valve rows filled above, and
             ' columns 2 to 4 are the three equivalent-length columns. If a loop's range changes,
             ' this row range must change with it.
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, 1, 2, 7, 4) = System.Drawing.SystemColors.ControlLight
