@@ -95,9 +95,8 @@ Partial Friend Class Pipe_Form
         TXT_DesignFactorHeatTransfer = TempControl
 
         TempControl = TXT_HTAreaRatio
-        ' Unlike the other checks, this one is handed CloseFormFlag rather than ErrorFlag. The
-        ' inclusive lower bound lets a ratio of 0 pass.
-        CheckParameterMagnitude(TempControl, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CloseFormFlag)
+        ' The inclusive lower bound lets a ratio of 0 pass.
+        CheckParameterMagnitude(TempControl, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         TXT_HTAreaRatio = TempControl
 
         ' Wall thickness, modulus and Poisson ratio are only checked when the user wavespeed

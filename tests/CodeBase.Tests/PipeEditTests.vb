@@ -239,4 +239,27 @@ Public Class PipeEditTests
         Assert.That(Cells, [Is].EqualTo("10,5"))
     End Sub
 
+    ' Pipe_Form.DataChecksOnClose.vb: OK with a negative heat transfer area ratio shows the
+    ' check's message and keeps the window open, saving nothing.
+    <Test>
+    Public Sub NegativeHeatTransferAreaRatioKeepsPipeWindowOpen()
+        BuildOnePipeModel()
+        Dim Saved As Boolean
+        Dim Log = RunWithDialogs(Sub() FORMWorkspace.LIN_Pipe_DblClick(1, 0, 1),
+            Function(F)
+                Dim P = TryCast(F, Pipe_Form)
+                If P Is Nothing Then Return False
+                P.CMB_Length.RENVEVIAListSetSelectedItem("feet", False)
+                P.TXT_Length.Text = "100"
+                P.TXT_HTAreaRatio.Text = "-1"
+                AnswerNested(Sub() P.BTN_OK.PerformClick())
+                Saved = PipeObj(1).LengthTotal > 0
+                If Not Saved Then P.BTN_Cancel.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, Has.Some.Contains("Heat Transfer Area Ratio"))
+        Assert.That(Saved, [Is].False)
+    End Sub
+
 End Class
