@@ -3342,9 +3342,9 @@ ErrorHandler:
         'Add all the turbulent values
         If Not TurbulentBranch Then
             ' When turbulent points exist, region 0 rows beyond LocalIntersect are dropped, except
-            ' the first row.
+            ' the first row. The rows are walked from the end, so a removal skips no row.
             With ScaledDataSet
-                For b = 1 To .NumDataPoints
+                For b = .NumDataPoints To 1 Step -1
                     If CInt(.YValue(b, 2)) = 0 Then
                         If .XValue(b) > LocalIntersect And b > 1 Then
                             .RemoveRow(b)
@@ -3356,9 +3356,9 @@ ErrorHandler:
 
         If ScaledDiameter < BaseDiameter And Not LaminarBranch Then
             ' When shrinking with laminar points present, region 1 rows left of LocalIntersect are
-            ' dropped, except the last row.
+            ' dropped, except the last row. The rows are walked from the end, as above.
             With ScaledDataSet
-                For b = 1 To .NumDataPoints
+                For b = .NumDataPoints To 1 Step -1
                     Select Case CInt(.YValue(b, 2))
                         Case 1
                             If .XValue(b) < LocalIntersect And b < .NumDataPoints Then

@@ -262,4 +262,24 @@ Public Class PipeEditTests
         Assert.That(Saved, [Is].False)
     End Sub
 
+    ' Pipe_Mod.vb: scaling a slurry curve to the same diameter drops both region 0 rows that lie
+    ' beyond the laminar/turbulent intersection (x 1.5), keeping the first row.
+    <Test>
+    Public Sub ScaledCurveDropsEveryLaminarRowBeyondIntersection()
+        StartBehindLicenceCheck()
+        Dim Base As New RawDataSet
+        With Base
+            .ResetNumYGroups(2)
+            .XUnits = "feet/sec"
+            .YUnits(1) = "psia"
+            For Each Pt In {({1.0F, 1.0F, 0F}), ({2.0F, 2.0F, 0F}), ({3.0F, 3.0F, 0F}), ({4.0F, 2.0F, 1.0F}), ({5.0F, 2.2F, 1.0F})}
+                Dim k As Integer = .AddXYData(Pt(0), Pt(1), 1, 0, False)
+                .AddXYData(Pt(0), Pt(2), 2, k, False)
+            Next
+        End With
+        Dim Scaled As RawDataSet = Nothing
+        NSLCalcScaledCurve(1.0F, Base, 1.0F, Scaled, 62.4F)
+        Assert.That(Enumerable.Range(1, Scaled.NumDataPoints).Select(Function(i) Scaled.XValue(i)), [Is].EqualTo({1, 1.5, 4, 5}).Within(0.001))
+    End Sub
+
 End Class
