@@ -62,10 +62,10 @@ Partial Module SolveMod
                         If VaporDataExists(JctObj(i).FluidIndex) Then
                             TempUnits = "feet2"
                             PipeIndex(1) = i
-                            GetValveSumOutputVars(1, PipeIndex, Properties, ValvesumEnum.valvesumReqCapacity, Units, 1, True, -1, UseOutputFile)
+                            GetValveSumOutputVars(1, PipeIndex, Properties, ValvesumEnum.valvesumReqCapacity, TempUnits, 1, True, -1, UseOutputFile)
                             TempArray(i) = Properties(1)
-                            ' The required capacity returned above becomes the area passed to
-                            ' StaticPress.
+                            ' The required capacity returned above, in square feet, becomes the
+                            ' area passed to StaticPress.
                             Area = TempArray(i)
                             ' Below the threshold flag, TempArray keeps the raw capacity value and
                             ' no vapour margin is computed.
