@@ -336,11 +336,14 @@ Partial Module SolveMod
             Dim tJctIndex As Integer
             For j As Integer = 1 To NumberOfComponentTypes(eComponent.Pump)
                 tJctIndex = JctPump(j).JctIndex
-                ' With variable density, each pump's fluid comes from its upstream pipe. Otherwise
+                ' With variable density, each pump's fluid comes from its upstream pipe, or from
+                ' its downstream pipe when submerged, as it then has none upstream. Otherwise
                 ' fluid 1 is used.
                 If SystemData.VariableProperties = VariablePropertyOption.VariableDensity Then
                     If Not JctObj(tJctIndex).JPump.SubmergedPump Then
                         ProjectFluidIndex = PipeObj(JctObj(tJctIndex).GetUpstreamPipeIndex(False)).FluidIndex
+                    Else
+                        ProjectFluidIndex = PipeObj(JctObj(tJctIndex).GetDownstreamPipeIndex).FluidIndex
                     End If
                 Else
                     ProjectFluidIndex = 1
