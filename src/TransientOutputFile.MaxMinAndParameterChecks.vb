@@ -491,7 +491,8 @@ Err_Renamed:
 
     ''' <summary>
     ''' Maps a section number to a slot within the pipe's output, according to the pipe's output
-    ''' type.
+    ''' type, and returns the slot's record offset from the pipe's first section (-1 when the pipe
+    ''' stores no output).
     ''' </summary>
     Private Function GetPipeSectionIndex(ByRef FilePipeIndex As Integer, ByRef nSec As Long) As Long
         Dim SectionRecordSize As Long
@@ -499,7 +500,7 @@ Err_Renamed:
             Case 0 'Every section's endpoints -- direct value passed.
                 GetPipeSectionIndex = nSec
             Case 4 'No output stored
-                GetPipeSectionIndex = -1
+                Return -1
             Case 1 'First and last sections endpoints
                 If nSec = 0 Then
                     GetPipeSectionIndex = 0
@@ -518,6 +519,7 @@ Err_Renamed:
                     End If
                 Next i
         End Select
+        SectionRecordSize = GetTransWHRecord(FilePipeIndex, 2, 0, 0, -1, False) - GetTransWHRecord(FilePipeIndex, 1, 0, 0, -1, False)
         GetPipeSectionIndex = GetPipeSectionIndex * SectionRecordSize
     End Function
 
