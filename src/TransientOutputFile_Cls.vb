@@ -547,6 +547,8 @@ Partial Friend Class TransientOutputFile
                     rec = rec + 1
                 Next
                 itemToRead.PipeTagList = JctPipeList.ToString
+                ' The writer's count of type-specific items follows the pipe list.
+                rec += 1
                 Dim tmpJctSpecData As New StringBuilder
                 Select Case .JctType
                     Case ModJctType.diJOrifice
