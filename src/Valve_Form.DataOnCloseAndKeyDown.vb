@@ -53,11 +53,11 @@ Partial Friend Class Valve_Form
         CheckSpecWinTemperature(TXT_BackTemperature, CMB_BackTemperatureUnits, ErrFlag, True, "")
 
 
-        If OPT_Loss_KConstant.Checked = True Then
+        If OPT_Loss_KConstant.Checked = True Or OPT_ValveSource_Darby3K.Checked = True Then
             If OPT_ValveSource_Darby3K.Checked = True Then
                 CommonControls.CheckParameterMagnitude(TXT_Loss, "K1", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "Ki", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "Kd", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss2, "Ki", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss3, "Kd", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
             Else
                 CommonControls.CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")

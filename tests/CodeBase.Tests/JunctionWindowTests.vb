@@ -261,6 +261,20 @@ Public Class JunctionWindowTests
         Assert.That(J2.JValve.LossValue2, [Is].EqualTo(20))
     End Sub
 
+    ' A user 3-K (Darby) valve given a negative Ki keeps its window open on OK (Ki and Kd were
+    ' checked in the K1 box, and only under the K Factor loss model, never with 3-K chosen).
+    <Test>
+    Public Sub Darby3KValveRefusesANegativeKi()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
+        J2.JValve.Darby3KLossType = 11
+        J2.JValve.LossValueUser = 0.5
+        J2.JValve.LossValueUser2 = 100
+        J2.JValve.LossValueUser3 = 4
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of Valve_Form)(Sub(F) TypeInto(F.TXT_Loss2, "-1"), Log), [Is].False, "OK kept the window open")
+    End Sub
+
     ' A transient table loaded with more points than its grid has rows (ResetMaxGridRowsOnDataLoad,
     ' as the junction windows load one): a column whose old last row has the optional colour takes
     ' it down the whole body, the new rows too; other columns keep theirs.
