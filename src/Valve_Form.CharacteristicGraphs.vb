@@ -256,7 +256,7 @@ Partial Friend Class Valve_Form
                     ' 0.7853981633974483 is pi/4, so area = pi/4 * D^2. For example, D = 1 ft
                     ' gives 0.785 ft2. With no connected pipe the area stays 0 and is reported
                     ' below.
-                    If DownstreamPipe IsNot Nothing Then BasisArea_Ft2 = CSng(0.7853981633974483 * Pow(DownstreamPipe.IDFeet(GlobalDeclarations.diaChangeEnum.diaSolverReduced), 2))
+                    If DownstreamPipe IsNot Nothing Then BasisArea_Ft2 = CSng(0.7853981633974483 * Pow(DownstreamPipe.IDFeet(GlobalDeclarations.diaChangeEnum.diaSolver), 2))
                 End If
 
             Case 2
@@ -271,7 +271,7 @@ Partial Friend Class Valve_Form
                 '0 = upstream pipe
                 If FormJctObj.GetUpstreamPipeIndex(False) > 0 Then
                     Dim UpstreamPipe As Pipe_Cls = PipeObj(FormJctObj.GetUpstreamPipeIndex(False))
-                    If UpstreamPipe IsNot Nothing Then BasisArea_Ft2 = CSng(0.7853981633974483 * Pow(UpstreamPipe.IDFeet(GlobalDeclarations.diaChangeEnum.diaSolverReduced), 2))
+                    If UpstreamPipe IsNot Nothing Then BasisArea_Ft2 = CSng(0.7853981633974483 * Pow(UpstreamPipe.IDFeet(GlobalDeclarations.diaChangeEnum.diaSolver), 2))
                 End If
 
         End Select

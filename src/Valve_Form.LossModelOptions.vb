@@ -42,7 +42,7 @@ Partial Friend Class Valve_Form
                         BaseDiameter = -1
                     Else
                         If BaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream Then
-                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInput)
                         Else
                             BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         End If
@@ -56,8 +56,8 @@ Partial Friend Class Valve_Form
                     If PipeObj(PipeIndex).IDUnits = "None" Then
                         BaseDiameter = -1
                     Else
-                        If BaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream Then
-                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                        If BaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaDownstream Then
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInput)
                         Else
                             BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         End If

@@ -275,6 +275,22 @@ Public Class JunctionWindowTests
         Assert.That(EnterJunctionWindow(Of Valve_Form)(Sub(F) TypeInto(F.TXT_Loss2, "-1"), Log), [Is].False, "OK kept the window open")
     End Sub
 
+    ' A valve whose upstream pipe is scaled to half its 4 in, its base area the upstream pipe's
+    ' own (not reduced), takes the 4 in (both choices took the reduced diameter).
+    <Test>
+    Public Sub ValveBaseDiameterOfAPipeIsNotReduced()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        AutoConnectAll(False)
+        PipeObj(PipeIndexFromTag(1)).ScalingFactor = 50
+        Dim Diameter As Object = Nothing
+        Dim Log As DialogLog = Nothing
+        EnterJunctionWindow(Of Valve_Form)(Sub(F)
+                                               F.CMB_BaseAreaType.SelectedIndex = F.CMB_BaseAreaType.RENVEVIAListGetIndex(GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream)
+                                               Diameter = GetType(Valve_Form).GetMethod("GetBaseDiameter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, Nothing)
+                                           End Sub, Log)
+        Assert.That(CSng(Diameter), [Is].EqualTo(4 / 12).Within(0.0001))
+    End Sub
+
     ' A transient table loaded with more points than its grid has rows (ResetMaxGridRowsOnDataLoad,
     ' as the junction windows load one): a column whose old last row has the optional colour takes
     ' it down the whole body, the new rows too; other columns keep theirs.
