@@ -81,6 +81,7 @@ Partial Module SolveMod
             For NBatchFiles = 1 To NumberOfBatchFiles
 
                 AutoVaryBatchError = False
+                SkipBatch = False
                 SolverError = SolverErrorEnum.NO_ERRORS
 
                 Dim CurrentScenarioPath As String
@@ -386,8 +387,8 @@ Partial Module SolveMod
                     AutoVaryBatchError = False
                     BatchError = True
                     Err.Clear()
-                    ' SkipBatch is passed ByRef and RunBatch resets it only before its loop. Once
-                    ' set, it also skips the solve for every later file in the batch.
+                    ' SkipBatch is passed ByRef and RunBatch resets it before each file, so only
+                    ' this file's solve is skipped.
                     SkipBatch = True
                 End If
 
