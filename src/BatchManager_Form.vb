@@ -613,7 +613,7 @@ Friend Class BatchManager_Form
                 LST_Files.BindStart()
                 With ComponentData.ScenarioMgr
                     For i = 1 To .NumScenarios
-                        ScenIndex = .SelectedScenarios(i)
+                        ScenIndex = i
                         If .Scenario(ScenIndex).IncludeInBatchFile Then
                             LST_Files.RENVEVIAListAdd(.Scenario(ScenIndex).FullPath)
                         End If

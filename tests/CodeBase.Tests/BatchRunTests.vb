@@ -101,6 +101,63 @@ Public Class BatchRunTests
         Assert.That(Flows(0), [Is].EqualTo(2.59).Within(0.5).Percent)
     End Sub
 
+    ' A batch of a model's child scenario marks it for the model's batch; the batch window opened
+    ' again, only that one of the two scenarios selected, lists it again (BatchManager_Form Load).
+    <Test>
+    Public Sub BatchWindowListsTheMarkedScenarioWhileFewerAreSelected()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        RunToCompletion("BatchScenario")
+        Files.AddRange(IO.Directory.GetFiles(IO.Path.GetDirectoryName(ProjectPathName), IO.Path.GetFileNameWithoutExtension(ProjectPathName) & ".*"))
+        Dim Child As String = ScenarioMgr.Scenario(1).FullPath & ScenarioMgr.ScenarioPathSeparator & "First"
+        Assert.That(Api.AFTAPICreateScenario(ScenarioMgr.Scenario(1).FullPath, "First"), Does.Not.StartWith("Error"))
+        Dim Listed As New List(Of String)
+        For Each Pass In {1, 2}
+            Dim Log = RunWithDialogs(
+                Sub() BehindLicenceCheck(Function()
+                                             FORMMDI.tb_File_startBatchRun.PerformClick()
+                                             Return True
+                                         End Function),
+                Function(F As Form)
+                    Dim Batch = TryCast(F, BatchManager_Form)
+                    If Batch Is Nothing Then Return False
+                    If Pass = 2 Then
+                        Listed.AddRange(Batch.LST_Files.RENVEVIAList.Select(Function(Item) Item.Name))
+                        Batch.BTN_Cancel.PerformClick()
+                        Return True
+                    End If
+                    Dim Add = RunWithDialogs(Sub() Batch.BTN_Add.PerformClick(),
+                                             Function(D As Form)
+                                                 Dim Pick = TryCast(D, SelectScenario_Form)
+                                                 If Pick Is Nothing Then Return False
+                                                 For Row = 1 To Pick.GRD_SelectScenarios.Rows - 1
+                                                     If CInt(Pick.GRD_SelectScenarios.RowData(Row)) = ScenarioMgr.GetScenarioIndex(Child) Then
+                                                         Pick.GRD_SelectScenarios.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 0) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                                                     End If
+                                                 Next
+                                                 Pick.BTN_Ok.PerformClick()
+                                                 Return True
+                                             End Function)
+                    Assert.That(Add.Failure, [Is].Null)
+                    Dim Run = RunWithDialogs(Sub() Batch.BTN_Start.PerformClick(),
+                                             Function(D As Form)
+                                                 Dim Info = TryCast(D, General_Info_Form)
+                                                 If Info Is Nothing Then Return False
+                                                 Info.BTN_Close.PerformClick()
+                                                 Return True
+                                             End Function)
+                    Assert.That(Run.Failure, [Is].Null)
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null, "pass " & Pass)
+            Assert.That(Log.Messages, [Is].Empty, "pass " & Pass)
+        Next
+        Assert.That(Listed, [Is].EqualTo({Child}))
+        Assert.That(ScenarioMgr.NumberOfSelectedScenarios, [Is].EqualTo(1))
+    End Sub
+
     ' A batch list file whose CONVERT entry comes before a saved model: the model is converted and
     ' saved, and the batch status says so once (SolveMod.BatchRun.vb).
     <Test>
