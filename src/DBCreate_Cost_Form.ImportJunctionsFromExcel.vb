@@ -10,12 +10,17 @@ Partial Friend Class DBCreate_Cost_Form
     ''' </summary>
     Private Sub ImportJunctionsFromExcel(ByVal FilePath As String)
 
-        Dim xlApp As Excel.Application = New Excel.Application
+        Dim xlApp As Excel.Application
         Dim xlWorkBook As Excel.Workbook = Nothing
         Dim xlWorkSheet As Excel.Worksheet
         Dim xlRange As Excel.Range
 
-        ' Is Excel installed?
+        ' Is Excel installed? Without it the constructor throws, and xlApp is left Nothing.
+        Try
+            xlApp = New Excel.Application
+        Catch ex As System.Runtime.InteropServices.COMException
+            xlApp = Nothing
+        End Try
 
         If xlApp Is Nothing Then
             ShowMessage("Excel could not be started.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))

@@ -11,7 +11,13 @@ Partial Friend Class DBCreate_Cost_Form
 	''' <param name="FilePath">The filepath containing pipe material cost data</param>
 	Private Sub ImportMaterialsFromExcel(ByVal FilePath As String)
 
-		Dim xlApp As New Microsoft.Office.Interop.Excel.Application
+		Dim xlApp As Microsoft.Office.Interop.Excel.Application
+		' Without Excel the constructor throws, and xlApp is left Nothing for the message below.
+		Try
+			xlApp = New Microsoft.Office.Interop.Excel.Application
+		Catch ex As System.Runtime.InteropServices.COMException
+			xlApp = Nothing
+		End Try
 		If xlApp Is Nothing Then
 			ShowMessage("Excel could not be started.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 			Exit Sub

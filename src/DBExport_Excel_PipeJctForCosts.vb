@@ -117,7 +117,12 @@ Friend Class DBExport_PipeJctForCosts_Form
         ' Picks up any visibility changes made through the context menu before rows are written.
         ReadDisplayOrderFromGrid()
 
-        objExcel = New Microsoft.Office.Interop.Excel.Application()
+        ' Without Excel the constructor throws, and objExcel is left Nothing for the message below.
+        Try
+            objExcel = New Microsoft.Office.Interop.Excel.Application()
+        Catch ex As System.Runtime.InteropServices.COMException
+            objExcel = Nothing
+        End Try
 
         If objExcel Is Nothing Then
             ShowMessage("Excel could not be started.", , MessageBoxIcon.Error, Me)
