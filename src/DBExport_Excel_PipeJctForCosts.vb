@@ -167,6 +167,7 @@ Friend Class DBExport_PipeJctForCosts_Form
 
         ' Output always starts at A1 of the first worksheet, so cells of an existing workbook in
         ' that range are overwritten.
+        Try
         objWorksheet = CType(objWorkbook.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
 
         CurrentRow = 1
@@ -234,6 +235,13 @@ Friend Class DBExport_PipeJctForCosts_Form
 
         ' Passing True saves the changes before closing.
         objWorkbook.Close(True)
+        Catch ex As Exception
+            ' A failed write or save closes the workbook unsaved and quits Excel before the error
+            ' goes on, so no hidden Excel is left holding the file.
+            objWorkbook.Close(False)
+            objExcel.Quit()
+            Throw
+        End Try
 
         objExcel.Quit()
 
