@@ -623,7 +623,7 @@ Partial Friend Class Valve_Form
 
     End Sub
 
-    Private Sub CMB_AltLoss_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs)
+    Private Sub CMB_AltLoss_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs) Handles CMB_AltLoss.SelectedIndexChanged
         Dim K1 As Single
         Dim K2 As Single
         Dim K3 As Single

@@ -19,7 +19,7 @@ Partial Class Valve_Form
     Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents OPT_XtSource_User As System.Windows.Forms.RadioButton
 
-    Private Sub OPT_ValveSource_EquivLength_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OPT_ValveSource_EquivLength_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ValveSource_EquivLength.CheckedChanged
 
         ' Unchecking resets the method to None. It holds EquivLength only while this option is
         ' checked.
@@ -62,7 +62,7 @@ Partial Class Valve_Form
 
     End Sub
 
-    Private Sub OPT_ValveSource_Darby3K_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OPT_ValveSource_Darby3K_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ValveSource_Darby3K.CheckedChanged
 
         ' Unchecking resets the method to None. It holds 3K only while this option is checked.
         If OPT_ValveSource_Darby3K.Checked = False Then

@@ -291,6 +291,25 @@ Public Class JunctionWindowTests
         Assert.That(CSng(Diameter), [Is].EqualTo(4 / 12).Within(0.0001))
     End Sub
 
+    ' A valve of the user's own 3-K loss (type 11) opened and closed with OK keeps its type and its
+    ' second value (the 3-K option and the type list had no handler joined, so the list stayed
+    ' empty and OK stored type -1 and second value -1).
+    <Test>
+    Public Sub UserThreeKValveKeepsItsValuesOnOK()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
+        J2.JValve.Darby3KLossType = 11
+        J2.JValve.LossValueUser = 0.5
+        J2.JValve.LossValueUser2 = 100
+        J2.JValve.LossValueUser3 = 4
+        Dim Log As DialogLog = Nothing
+        EnterJunctionWindow(Of Valve_Form)(Sub(F)
+                                               End Sub, Log)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(J2.JValve.Darby3KLossType, [Is].EqualTo(11))
+        Assert.That(J2.JValve.LossValueUser2, [Is].EqualTo(100))
+    End Sub
+
     ' A transient table loaded with more points than its grid has rows (ResetMaxGridRowsOnDataLoad,
     ' as the junction windows load one): a column whose old last row has the optional colour takes
     ' it down the whole body, the new rows too; other columns keep theirs.
