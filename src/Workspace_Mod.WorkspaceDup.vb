@@ -270,17 +270,17 @@ Partial Module Workspace_Mod
         End If
 
         ' Points category 2 pump takeoff references at the copies of the referenced junctions. A
-        ' referenced junction that was not selected has no key in newJctNumsByOld, so the lookup
-        ' throws.
+        ' referenced junction that was not selected has no key in newJctNumsByOld, and the
+        ' reference keeps pointing at the original junction, as a paste leaves it.
         For idx = GlobalDeclarations.MaxJctIndex - GlobalDeclarations.SelectedObjs.NumSelectedJcts() + 1 To GlobalDeclarations.MaxJctIndex
             If idx > 0 Then
                 With GlobalDeclarations.JctObj(idx)
                     If .JctType = 17 Then
                         If .JPump.PumpCategory = 2 Then
-                            If .JPump.UpstreamJctForTakeoffCalcs > 0 Then
+                            If .JPump.UpstreamJctForTakeoffCalcs > 0 AndAlso newJctNumsByOld.ContainsKey(.JPump.UpstreamJctForTakeoffCalcs) Then
                                 .JPump.UpstreamJctForTakeoffCalcs = newJctNumsByOld(.JPump.UpstreamJctForTakeoffCalcs)
                             End If
-                            If .JPump.DownstreamJctForTakeoffCalcs > 0 Then
+                            If .JPump.DownstreamJctForTakeoffCalcs > 0 AndAlso newJctNumsByOld.ContainsKey(.JPump.DownstreamJctForTakeoffCalcs) Then
                                 .JPump.DownstreamJctForTakeoffCalcs = newJctNumsByOld(.JPump.DownstreamJctForTakeoffCalcs)
                             End If
                         End If

@@ -142,6 +142,34 @@ Public Class PipeEditTests
         Assert.That(ModelState(), [Is].EqualTo(Pasted))
     End Sub
 
+    ' Edit > Duplicate Special with an increment of 10 (Workspace_Mod.WorkspaceDup.vb) of a
+    ' takeoff pump J3 (category 2) alone, its takeoff junction J1 left unselected: the copy J13 is made
+    ' with no error and keeps J1 as its takeoff junction.
+    <Test>
+    Public Sub DuplicateSpecialOfTakeoffPumpAloneKeepsItsTakeoffJunction()
+        BuildOnePipeModel()
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 300, 400), [Is].Empty)
+        Dim Pump = JctObj(JctTagRegister.GetObjIndexFromTag(3))
+        Pump.JPump.PumpCategory = 2
+        Pump.JPump.UpstreamJctForTakeoffCalcs = 1
+        Pump.JPump.DownstreamJctForTakeoffCalcs = -1
+        FORMWorkspace.DiagramWS.Selection.Select(Pump.GoJunction.Image)
+        FORMWorkspace.vw_ObjectSingleClicked(FORMWorkspace.DiagramWS, New Northwoods.Go.GoObjectEventArgs(Pump.GoJunction.Image, New Northwoods.Go.GoInputEventArgs()))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Edit_DuplicateSpecial.PerformClick(),
+            Function(F)
+                Dim D = TryCast(F, DuplicateSpecial_Form)
+                If D Is Nothing Then Return False
+                D.CHK_Increment.Checked = True
+                D.CMB_Increment.Text = "10"
+                AnswerNested(Sub() D.BTN_OK.PerformClick())
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(JctTagRegister.GetObjIndexFromTag(13), [Is].GreaterThan(0))
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(13)).JPump.UpstreamJctForTakeoffCalcs, [Is].EqualTo(1))
+    End Sub
+
     ' Edit > Delete of a visible pipe (one whose number no junction has) deletes
     ' it with no prompt about hidden objects.
     <Test>
