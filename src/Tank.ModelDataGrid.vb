@@ -76,10 +76,11 @@ Partial Friend Class Tank
             Case 135
                 If GetAppNumber("") = 20 OrElse (GetAppNumber("") = 6 AndAlso XTSEnabled) Then
 
+                    ' The heat units have no value beside them, so each branch takes one cell.
                     If UnitsExist(FiniteTankHeat_Units) Then
                         ClipSB.Append(vbTab & GetCustomDisplayUnit(25, FiniteTankHeat_Units).Trim)
                     Else
-                        ClipSB.Append(vbTab & vbTab)
+                        ClipSB.Append(vbTab)
                     End If
                 End If
 

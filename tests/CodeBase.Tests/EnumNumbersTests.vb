@@ -389,6 +389,28 @@ Public Class EnumNumbersTests
         Assert.That(Cells(), [Is].EqualTo(Columns), "traditional")
     End Sub
 
+    ' The Model Data grid's tank row (Tank.ModelDataGrid.vb, FillJctTypeMDGrid) with the transient
+    ' module on: the heat units (135) have no value beside them, and take one cell whether given or
+    ' not, so the columns after them stay in place.
+    <Test>
+    Public Sub TankHeatUnitsTakeOneModelDataCellGivenOrNot()
+        StartBehindLicenceCheck()
+        Dim Index = BuildTwoPipeModel(JunctionTypeEnum.TANK)
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Dim Cells = Function(Units As String) As Integer
+                            JctObj(Index).JTank.FiniteTankHeat_Units = Units
+                            Dim Row As New Text.StringBuilder
+                            JctObj(Index).JTank.FillJctTypeMDGrid(JctObj(Index), 135, Row)
+                            Return Row.ToString().Count(Function(C) C = vbTab)
+                        End Function
+            Assert.That({Cells("Btu/s"), Cells("None")}, [Is].EqualTo({1, 1}))
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
     ' A pipe's geometry code picks how its sizes give its flow diameter (IDChange): a non-cylindrical
     ' pipe (2) of 2 sq. ft flow area and 6 ft wetted perimeter has the hydraulic diameter 4A/P.
     <Test>
