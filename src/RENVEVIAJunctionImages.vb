@@ -462,8 +462,10 @@ Public Class RENVEVIAJunctionImages
                 Directory.GetFiles(My.Application.Info.DirectoryPath & "\Custom Junction Images", "*.png")
                 For Each fstr As String In Directory.GetFiles(My.Application.Info.DirectoryPath & "\Custom Junction Images", "*.png")
                     Try
-                        Dim fs As New FileStream(fstr, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                        Dim image As Bitmap = LoadImage(fs)
+                        Dim image As Bitmap
+                        Using fs As New FileStream(fstr, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                            image = LoadImage(fs)
+                        End Using
                         Dim fstrinfo As New FileInfo(fstr)
                         ' Existing keys win. A saved file with a built-in's name, or one already
                         ' loaded, is not added again.

@@ -11,6 +11,31 @@ Public Class MainWindowTests
         Assert.That(FORMWorkspace, [Is].Not.Null)
     End Sub
 
+    ' RENVEVIAJunctionImages.vb: a custom junction image saved in the Custom Junction Images
+    ' folder loads as the workspace's start loads it, and its file is closed again after.
+    <Test>
+    Public Sub SavedCustomImageLoadsAndClosesItsFile()
+        StartBehindLicenceCheck()
+        Dim Folder As String = IO.Path.Combine(CodeBase.My.Application.Info.DirectoryPath, "Custom Junction Images")
+        Dim Made As Boolean = Not IO.Directory.Exists(Folder)
+        IO.Directory.CreateDirectory(Folder)
+        Dim Saved As String = IO.Path.Combine(Folder, "3990.png")
+        Using Img As New Drawing.Bitmap(32, 32)
+            Img.Save(Saved, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            Assert.That(RunWithDialogs(Sub() JunctionImages.AddSavedCustomImages()).Messages, [Is].Empty)
+            Assert.That(JunctionImages.CustomKeys, Does.Contain("3990"))
+            Assert.DoesNotThrow(Sub()
+                                    Using Fs As New IO.FileStream(Saved, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                                    End Using
+                                End Sub)
+        Finally
+            JunctionImages.DeleteCustomImage("3990")
+            If Made Then IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
     ' The main menu shows its menus, and a click on Help > About runs the command through
     ' the program's dispatcher (Command_Click), which opens the About window.
     <Test>
