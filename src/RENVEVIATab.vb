@@ -149,7 +149,8 @@ Public Class RENVEVIATabPage
 		End Set
 	End Property
 	Protected Overrides Sub Dispose(disposing As Boolean)
-		'Do not allow Dispose, otherwise we lose the parent tabcontrol
-
+		'Do not allow Dispose while the page is in its tab control, otherwise we lose the parent tabcontrol.
+		'The tab control's own Dispose takes the page out first and then releases it here.
+		If Parent Is Nothing Then MyBase.Dispose(disposing)
 	End Sub
 End Class

@@ -161,6 +161,19 @@ Public Class FormsTests
         Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
     End Sub
 
+    ' RENVEVIATab.vb: closing the valve's property form disposes its shown tab page with the form.
+    <Test>
+    Public Sub ValveFormClosedDisposesItsTabPage()
+        StartBehindLicenceCheck()
+        Dim JctIndex As Integer = AddJunction(JunctionTypeEnum.VALVE)
+        Dim Watch As DialogWatch = Nothing
+        Dim Page As Control = Nothing
+        OpenJunctionForm(Of Valve_Form)(JctIndex, Watch, Sub(f) Page = f.TAB_Specs.SelectedTab)
+        Assert.That(Watch.Messages, [Is].Empty)
+        Assert.That(Page, [Is].Not.Null)
+        Assert.That(Page.IsDisposed, [Is].True)
+    End Sub
+
     ' OK on the valve's property form writes an edited name back to the junction and the open
     ' is not cancelled.
     <Test>
