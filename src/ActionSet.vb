@@ -692,10 +692,10 @@ Friend Class ActionSet
 		' The opposite rotation is applied to reverse the recorded one.
 		If directionClockwise = UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft Then
 			GlobalDeclarations.FORMMDI.MNU_ArrangeRotateRight(True)
-            GlobalDeclarations.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft, GlobalDeclarations.SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconLeft)
+            GlobalDeclarations.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconRight, GlobalDeclarations.SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconLeft)
         Else
 			GlobalDeclarations.FORMMDI.MNU_ArrangeRotateLeft(True)
-            GlobalDeclarations.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconRight, GlobalDeclarations.SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconRight)
+            GlobalDeclarations.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft, GlobalDeclarations.SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconRight)
         End If
 
 	End Sub

@@ -170,6 +170,26 @@ Public Class PipeEditTests
         Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(13)).JPump.UpstreamJctForTakeoffCalcs, [Is].EqualTo(1))
     End Sub
 
+    ' ActionSet.vb: Rotate Icon Right on a junction, then Undo, then Redo, leaves the icon
+    ' rotated right as it was before the Undo.
+    <Test>
+    Public Sub RotateIconThenUndoThenRedo()
+        BuildOnePipeModel()
+        Dim Jct = JctObj(1).GoJunction
+        FORMWorkspace.DiagramWS.Selection.Select(Jct)
+        FORMWorkspace.vw_ObjectSingleClicked(FORMWorkspace.DiagramWS, New Northwoods.Go.GoObjectEventArgs(Jct, New Northwoods.Go.GoInputEventArgs()))
+        ' A junction with no rotation of its own shows its type's default.
+        Dim Shown = Function() If(JctObj(1).IconRotation < 0, ToolboxData(JctObj(1).JctType).UserDefaultRotation, JctObj(1).IconRotation)
+        Dim Before As Integer = Shown()
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_RotateIconsRight.PerformClick()).Messages, [Is].Empty, "rotate")
+        Dim Rotated As Integer = Shown()
+        Assert.That(Rotated, [Is].Not.EqualTo(Before))
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_Undo.PerformClick()).Messages, [Is].Empty, "undo")
+        Assert.That(Shown(), [Is].EqualTo(Before), "after undo")
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_Redo.PerformClick()).Messages, [Is].Empty, "redo")
+        Assert.That(Shown(), [Is].EqualTo(Rotated), "after redo")
+    End Sub
+
     ' Edit > Delete of a visible pipe (one whose number no junction has) deletes
     ' it with no prompt about hidden objects.
     <Test>
