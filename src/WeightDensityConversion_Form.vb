@@ -2,7 +2,7 @@ Imports System.Math
 
 ''' <summary>
 ''' Dialog that derives a pipe material's density from its diameters and weight per unit length;
-''' Cancelled records whether it was closed by Cancel.
+''' Cancelled records whether it was closed without OK (by Cancel or the close box).
 ''' </summary>
 Friend Class WeightDensityConversion_Form
 	Inherits System.Windows.Forms.Form
@@ -64,10 +64,11 @@ Friend Class WeightDensityConversion_Form
 	End Sub
 	
 	''' <summary>
-	''' Cancelled keeps the False set at load, marking the result as accepted.
+	''' Clears the Cancelled set at load, marking the result as accepted.
 	''' </summary>
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
 
+		Cancelled = False
 		''Unload the form
 		Me.Close()
 	End Sub
@@ -101,8 +102,8 @@ Friend Class WeightDensityConversion_Form
 		''Set the form's font
 		Call SetFonts(Me)
 
-		''Set the cancelled property
-		Cancelled = False
+		''Set the cancelled property; only OK clears it
+		Cancelled = True
 		
 		''Center the form on the monitor
 		Call CenterForm((Me))

@@ -262,4 +262,55 @@ Public Class FormsTests
         Assert.That(CheckedAfter, [Is].EqualTo({PipeIndexFromTag(2)}))
     End Sub
 
+    ' Database > Pipe Materials, Specify Physical Properties of a user material, then Density
+    ' Conversion: a density worked out there and the dialog shut with its close box (not OK)
+    ' leaves the material's density box as it was.
+    <Test>
+    Public Sub DensityConversionClosedByCloseBoxIsCancelled()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = ComponentData.DatabaseObj(2).FileName
+        Dim Saved As Byte() = IO.File.ReadAllBytes(UserLibrary)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ' A material of the local user library, stored as reading that library stores it.
+        PutMatInDB("0,Density Test Pipe,1 inch,STD,1.049,inches,0.133,inches", 2)
+        Dim Before As String = Nothing, After As String = Nothing, Worked As String = Nothing
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.MNU_DatabaseMaterial(),
+                Function(F As Form)
+                    If TypeOf F Is LibraryMgr_Form Then
+                        Dim Manager = CType(F, LibraryMgr_Form)
+                        Dim Materials = Manager.PNL_SectionUCSpace.Controls.OfType(Of DBManage_Material_Form).First()
+                        Materials.TVW_Materials.SelectedNode = Materials.TVW_Materials.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(N) N.Text = "Density Test Pipe")
+                        Materials.TAB_Specs.SelectedTabPage = Materials.TAB_PipeThermophysicalProperties
+                        AnswerNested(Sub() Materials.BTN_SpecifyPhysicalProperties.PerformClick())
+                        Manager.BTN_Close.PerformClick()
+                    ElseIf TypeOf F Is CurveFit_Form Then
+                        Dim Curve = CType(F, CurveFit_Form)
+                        Curve.TAB_Data.SelectedTabPage = Curve.TAB_EnthalpyData
+                        Before = Curve.TXT_MaterialDensity.Text
+                        AnswerNested(Sub() Curve.BTN_DensityConversion.PerformClick())
+                        After = Curve.TXT_MaterialDensity.Text
+                        Curve.BTN_Cancel.PerformClick()
+                    ElseIf TypeOf F Is WeightDensityConversion_Form Then
+                        Dim Conversion = CType(F, WeightDensityConversion_Form)
+                        Conversion.TXT_ID.Text = "1"
+                        Conversion.TXT_OD.Text = "2"
+                        Conversion.TXT_UnitWeight.Text = "10"
+                        Conversion.BTN_Convert.PerformClick()
+                        Worked = Conversion.TXT_MaterialDensity.Text
+                        Conversion.Close()
+                    Else
+                        Return False
+                    End If
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Worked, [Is].Not.Null.And.Not.Empty, "density worked out")
+            Assert.That(After, [Is].EqualTo(Before), "density box after the close box")
+        Finally
+            IO.File.WriteAllBytes(UserLibrary, Saved)
+            RunWithDialogs(Sub() Call New AFTAPI.AFTAPIService().AFTAPICreateNewModel())
+        End Try
+    End Sub
+
 End Class
