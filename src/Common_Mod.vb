@@ -308,7 +308,9 @@ RoutineError:
 
         Try
             Dim ps As Process = Process.Start(FullPathName, CmdParams)
-            If ps.ExitCode = ERROR_SUCCESS Then
+            ' A program still running, or a file handed to one already running (no process
+            ' returned), is a launch that worked; only one that has ended reports its exit code.
+            If ps Is Nothing OrElse Not ps.HasExited OrElse ps.ExitCode = ERROR_SUCCESS Then
                 Return True
             Else
                 Return False

@@ -313,4 +313,15 @@ Public Class FormsTests
         End Try
     End Sub
 
+    ' The help and web links open their file or program through LaunchApp; a program that is
+    ' still running when LaunchApp looks (here sleep, given 2 seconds) counts as launched.
+    <Test>
+    Public Sub LaunchOfAProgramThatKeepsRunningSucceeds()
+        StartBehindLicenceCheck()
+        Dim Launched As Boolean
+        Dim Log = RunWithDialogs(Sub() Launched = LaunchApp("/bin/sleep", 0, True, "2"))
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Launched, [Is].True)
+    End Sub
+
 End Class
