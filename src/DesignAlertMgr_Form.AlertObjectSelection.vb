@@ -394,13 +394,13 @@ Partial Friend Class DesignAlertMgr_Form
     End Sub
 
     Private Sub BTN_SelectPipes_All_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_SelectPipes_All.Click
+        If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
         ' LoadFlag holds off per-item handling while many boxes change; one full update with -1
         ' follows at the end.
         LoadFlag = True
         Dim I As Integer
         Dim Selected As Boolean
         With LST_ShowPipesJcts
-            If .Items.Count = 0 Then Exit Sub
             ' Hidden during the bulk change to avoid redrawing each row.
             .Visible = False
             Selected = True
@@ -423,10 +423,10 @@ Partial Friend Class DesignAlertMgr_Form
     End Sub
 
     Private Sub BTN_SelectPipes_Invert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_SelectPipes_Invert.Click
+        If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
         LoadFlag = True
         Dim I As Integer
         With LST_ShowPipesJcts
-            If .Items.Count = 0 Then Exit Sub
             .Visible = False
             For I = 0 To .RENVEVIAList.Count - 1
                 .SetItemChecked(I, Not .GetItemChecked(I))
@@ -444,11 +444,11 @@ Partial Friend Class DesignAlertMgr_Form
     End Sub
 
     Private Sub BTN_SelectPipes_None_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_SelectPipes_None.Click
+        If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
         LoadFlag = True
         Dim I As Integer
         Dim Selected As Boolean
         With LST_ShowPipesJcts
-            If .Items.Count = 0 Then Exit Sub
             .Visible = False
             Selected = False
             For I = 0 To LST_ShowPipesJcts.RENVEVIAList.Count - 1
@@ -469,12 +469,12 @@ Partial Friend Class DesignAlertMgr_Form
     End Sub
 
     Private Sub BTN_SelectPipes_Workspace_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_SelectPipes_Workspace.Click
+        If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
         LoadFlag = True
         Dim I As Integer
         Dim Selected As Boolean
 
         With LST_ShowPipesJcts
-            If .Items.Count = 0 Then Exit Sub
             .Visible = False
             For I = 0 To .RENVEVIAList.Count - 1
                 Selected = False
@@ -523,7 +523,6 @@ Partial Friend Class DesignAlertMgr_Form
         Dim NewParentCtrl As RENVEVIACheckedListBox 'pipelist control on SelectSpecial form
         Dim NewSelectionForm As SelectSpecial_Form
         If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
-        LoadFlag = True
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         NewSelectionForm = New SelectSpecial_Form(False)
         With NewSelectionForm
@@ -556,6 +555,8 @@ Partial Friend Class DesignAlertMgr_Form
             If FormWasCancelled(NewSelectionForm) Then
                 Exit Sub
             End If
+            ' Set only here, past the exits above, so none of them leaves it set.
+            LoadFlag = True
             LST_ShowPipesJcts.Visible = False
             For I = 0 To NewParentCtrl.RENVEVIAList.Count - 1
                 PipeOrJctNUmber = NewParentCtrl.RENVEVIAList(I).Value

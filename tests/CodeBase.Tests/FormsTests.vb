@@ -324,4 +324,73 @@ Public Class FormsTests
         Assert.That(Launched, [Is].True)
     End Sub
 
+    ' Tools > Design Alerts on a model with no pipes: a new alert lists no pipes, and Select All
+    ' on that empty list leaves a later change of object type to junctions in force (the
+    ' parameter list then offers the junction parameters).
+    <Test>
+    Public Sub DesignAlertSelectAllOnEmptyListKeepsLaterTypeChange()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Dim Listed As Integer = -1
+        Dim Params As New List(Of Integer)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+            Function(F As Form)
+                Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                If Manager Is Nothing Then Return False
+                With Manager
+                    .BTN_CreateDesignAlert.PerformClick()
+                    Listed = .LST_ShowPipesJcts.Items.Count
+                    .BTN_SelectPipes_All.PerformClick()
+                    .CMB_DAObjectType.RENVEVIAListSetSelectedItem(CInt(objtypesEnum.objtypeJct))
+                    Params.AddRange(.CMB_AvailableDA.RENVEVIAList.Select(Function(I) I.Value))
+                    AnswerNested(Sub() .BTN_Cancel.PerformClick())
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Listed, [Is].EqualTo(0))
+        Assert.That(Params.Take(6).ToArray(), [Is].EqualTo({1, 2, 3, 4, 5, 6}), "parameters after the change to junctions")
+    End Sub
+
+    ' Tools > Design Alerts: a new alert on three pipes, Select Special cancelled, then a change
+    ' of object type to junctions is in force (the parameter list offers the junction parameters).
+    <Test>
+    Public Sub DesignAlertSelectSpecialCancelKeepsLaterTypeChange()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        For Tag As Integer = 1 To 4
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, 100 * Tag, 200), [Is].Empty)
+        Next
+        For Tag As Integer = 1 To 3
+            Assert.That(Api.AFTAPIAddPipe(Tag, Tag, Tag + 1), [Is].Empty)
+        Next
+        Dim Shown As Boolean
+        Dim Params As New List(Of Integer)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+            Function(F As Form)
+                Dim Special = TryCast(F, SelectSpecial_Form)
+                If Special IsNot Nothing Then
+                    Shown = True
+                    Special.BTN_Cancel.PerformClick()
+                    Return True
+                End If
+                Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                If Manager Is Nothing Then Return False
+                With Manager
+                    .BTN_CreateDesignAlert.PerformClick()
+                    AnswerNested(Sub() .BTN_SelectSpecialPipes.PerformClick())
+                    .CMB_DAObjectType.RENVEVIAListSetSelectedItem(CInt(objtypesEnum.objtypeJct))
+                    Params.AddRange(.CMB_AvailableDA.RENVEVIAList.Select(Function(I) I.Value))
+                    AnswerNested(Sub() .BTN_Cancel.PerformClick())
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Shown, [Is].True)
+        Assert.That(Params.Take(6).ToArray(), [Is].EqualTo({1, 2, 3, 4, 5, 6}), "parameters after the change to junctions")
+    End Sub
+
 End Class
