@@ -304,9 +304,12 @@ Partial Class AS_Fluid_GasUC
                 ansr = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
                 If ansr = DialogResult.No Then
 
-                    ' Answering No selects Chempak, whatever database was chosen before. Its
-                    ' CheckedChanged handler then runs and rebuilds the panel for Chempak.
+                    ' Answering No checks Chempak again (of the other databases, the only one whose
+                    ' tree holds more than one fluid) with its CheckedChanged handler held off, so
+                    ' the panel and the mixture in the project tree stay as they were.
+                    RemoveHandler OPT_Database_Chempak.CheckedChanged, AddressOf OPT_Database_Chempak_CheckedChanged
                     OPT_Database_Chempak.Checked = True
+                    AddHandler OPT_Database_Chempak.CheckedChanged, AddressOf OPT_Database_Chempak_CheckedChanged
                     If OPT_Database_Chempak.Enabled And OPT_Database_Chempak.Visible Then OPT_Database_Chempak.Focus()
                     Exit Sub
                 End If

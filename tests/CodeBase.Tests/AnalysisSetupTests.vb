@@ -283,4 +283,44 @@ Public Class AnalysisSetupTests
         Assert.That(After.IsEquivalentTo(Before), [Is].False)
     End Sub
 
+    ' Analysis Setup, Fluid, with two Chempak fluids in the project tree: choosing REFPROP and
+    ' answering No to the warning that the mixture will be lost keeps Chempak and both fluids.
+    <Test>
+    Public Sub GasFluidPanelKeepsMixtureWhenRefPropSwitchIsDeclined()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+        With ComponentData.SystemData
+            .DatabaseSource = ComponentData.FluidDatabase.ChempakDB
+            ReDim .ProjectFluid(2)
+            .ProjectFluid(1) = New Fluid With {.FluidName = "Methane", .CPFluid_IR = 1}
+            .ProjectFluid(2) = New Fluid With {.FluidName = "Ethane", .CPFluid_IR = 2}
+            .NumberOfProjectFluids = 2
+        End With
+        Dim Before As Integer = -1, After As Integer = -1, Chempak As Boolean
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    AnswerNested(Sub() GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith("Fluid Properties")), {EventArgs.Empty}))
+                    AnswerNested(Sub() ClickSection(F, "Fluid"))
+                    Dim UC As AS_Fluid_GasUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_Fluid_GasUC)().First()
+                    Before = UC.TVW_ProjectFluids.Nodes.Count
+                    AnswerNested(Sub() UC.OPT_Database_RefProp.PerformClick())
+                    After = UC.TVW_ProjectFluids.Nodes.Count
+                    Chempak = UC.OPT_Database_Chempak.Checked
+                    CType(F.Controls.Find("BTN_Cancel", True)(0), Button).PerformClick()
+                    Return True
+                End Function, DialogResult.No)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, Has.Some.Contains("mixture information will be lost"))
+            Assert.That(Before, [Is].EqualTo(2))
+            Assert.That(After, [Is].EqualTo(2), "fluids in the project tree")
+            Assert.That(Chempak, [Is].True)
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+        End Try
+    End Sub
+
 End Class
