@@ -161,6 +161,19 @@ Public Class FormsTests
         Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
     End Sub
 
+    ' RENVEVIATab.vb: closing the valve's property form disposes its shown tab page with the form.
+    <Test>
+    Public Sub ValveFormClosedDisposesItsTabPage()
+        StartBehindLicenceCheck()
+        Dim JctIndex As Integer = AddJunction(JunctionTypeEnum.VALVE)
+        Dim Watch As DialogWatch = Nothing
+        Dim Page As Control = Nothing
+        OpenJunctionForm(Of Valve_Form)(JctIndex, Watch, Sub(f) Page = f.TAB_Specs.SelectedTab)
+        Assert.That(Watch.Messages, [Is].Empty)
+        Assert.That(Page, [Is].Not.Null)
+        Assert.That(Page.IsDisposed, [Is].True)
+    End Sub
+
     ' OK on the valve's property form writes an edited name back to the junction and the open
     ' is not cancelled.
     <Test>
@@ -247,6 +260,137 @@ Public Class FormsTests
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(CheckedInDialog, [Is].EqualTo({PipeIndexFromTag(2)}))
         Assert.That(CheckedAfter, [Is].EqualTo({PipeIndexFromTag(2)}))
+    End Sub
+
+    ' Database > Pipe Materials, Specify Physical Properties of a user material, then Density
+    ' Conversion: a density worked out there and the dialog shut with its close box (not OK)
+    ' leaves the material's density box as it was.
+    <Test>
+    Public Sub DensityConversionClosedByCloseBoxIsCancelled()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = ComponentData.DatabaseObj(2).FileName
+        Dim Saved As Byte() = IO.File.ReadAllBytes(UserLibrary)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ' A material of the local user library, stored as reading that library stores it.
+        PutMatInDB("0,Density Test Pipe,1 inch,STD,1.049,inches,0.133,inches", 2)
+        Dim Before As String = Nothing, After As String = Nothing, Worked As String = Nothing
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.MNU_DatabaseMaterial(),
+                Function(F As Form)
+                    If TypeOf F Is LibraryMgr_Form Then
+                        Dim Manager = CType(F, LibraryMgr_Form)
+                        Dim Materials = Manager.PNL_SectionUCSpace.Controls.OfType(Of DBManage_Material_Form).First()
+                        Materials.TVW_Materials.SelectedNode = Materials.TVW_Materials.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(N) N.Text = "Density Test Pipe")
+                        Materials.TAB_Specs.SelectedTabPage = Materials.TAB_PipeThermophysicalProperties
+                        AnswerNested(Sub() Materials.BTN_SpecifyPhysicalProperties.PerformClick())
+                        Manager.BTN_Close.PerformClick()
+                    ElseIf TypeOf F Is CurveFit_Form Then
+                        Dim Curve = CType(F, CurveFit_Form)
+                        Curve.TAB_Data.SelectedTabPage = Curve.TAB_EnthalpyData
+                        Before = Curve.TXT_MaterialDensity.Text
+                        AnswerNested(Sub() Curve.BTN_DensityConversion.PerformClick())
+                        After = Curve.TXT_MaterialDensity.Text
+                        Curve.BTN_Cancel.PerformClick()
+                    ElseIf TypeOf F Is WeightDensityConversion_Form Then
+                        Dim Conversion = CType(F, WeightDensityConversion_Form)
+                        Conversion.TXT_ID.Text = "1"
+                        Conversion.TXT_OD.Text = "2"
+                        Conversion.TXT_UnitWeight.Text = "10"
+                        Conversion.BTN_Convert.PerformClick()
+                        Worked = Conversion.TXT_MaterialDensity.Text
+                        Conversion.Close()
+                    Else
+                        Return False
+                    End If
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Worked, [Is].Not.Null.And.Not.Empty, "density worked out")
+            Assert.That(After, [Is].EqualTo(Before), "density box after the close box")
+        Finally
+            IO.File.WriteAllBytes(UserLibrary, Saved)
+            RunWithDialogs(Sub() Call New AFTAPI.AFTAPIService().AFTAPICreateNewModel())
+        End Try
+    End Sub
+
+    ' The help and web links open their file or program through LaunchApp; a program that is
+    ' still running when LaunchApp looks (here sleep, given 2 seconds) counts as launched.
+    <Test>
+    Public Sub LaunchOfAProgramThatKeepsRunningSucceeds()
+        StartBehindLicenceCheck()
+        Dim Launched As Boolean
+        Dim Log = RunWithDialogs(Sub() Launched = LaunchApp("/bin/sleep", 0, True, "2"))
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Launched, [Is].True)
+    End Sub
+
+    ' Tools > Design Alerts on a model with no pipes: a new alert lists no pipes, and Select All
+    ' on that empty list leaves a later change of object type to junctions in force (the
+    ' parameter list then offers the junction parameters).
+    <Test>
+    Public Sub DesignAlertSelectAllOnEmptyListKeepsLaterTypeChange()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Dim Listed As Integer = -1
+        Dim Params As New List(Of Integer)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+            Function(F As Form)
+                Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                If Manager Is Nothing Then Return False
+                With Manager
+                    .BTN_CreateDesignAlert.PerformClick()
+                    Listed = .LST_ShowPipesJcts.Items.Count
+                    .BTN_SelectPipes_All.PerformClick()
+                    .CMB_DAObjectType.RENVEVIAListSetSelectedItem(CInt(objtypesEnum.objtypeJct))
+                    Params.AddRange(.CMB_AvailableDA.RENVEVIAList.Select(Function(I) I.Value))
+                    AnswerNested(Sub() .BTN_Cancel.PerformClick())
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Listed, [Is].EqualTo(0))
+        Assert.That(Params.Take(6).ToArray(), [Is].EqualTo({1, 2, 3, 4, 5, 6}), "parameters after the change to junctions")
+    End Sub
+
+    ' Tools > Design Alerts: a new alert on three pipes, Select Special cancelled, then a change
+    ' of object type to junctions is in force (the parameter list offers the junction parameters).
+    <Test>
+    Public Sub DesignAlertSelectSpecialCancelKeepsLaterTypeChange()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        For Tag As Integer = 1 To 4
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, 100 * Tag, 200), [Is].Empty)
+        Next
+        For Tag As Integer = 1 To 3
+            Assert.That(Api.AFTAPIAddPipe(Tag, Tag, Tag + 1), [Is].Empty)
+        Next
+        Dim Shown As Boolean
+        Dim Params As New List(Of Integer)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+            Function(F As Form)
+                Dim Special = TryCast(F, SelectSpecial_Form)
+                If Special IsNot Nothing Then
+                    Shown = True
+                    Special.BTN_Cancel.PerformClick()
+                    Return True
+                End If
+                Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                If Manager Is Nothing Then Return False
+                With Manager
+                    .BTN_CreateDesignAlert.PerformClick()
+                    AnswerNested(Sub() .BTN_SelectSpecialPipes.PerformClick())
+                    .CMB_DAObjectType.RENVEVIAListSetSelectedItem(CInt(objtypesEnum.objtypeJct))
+                    Params.AddRange(.CMB_AvailableDA.RENVEVIAList.Select(Function(I) I.Value))
+                    AnswerNested(Sub() .BTN_Cancel.PerformClick())
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Shown, [Is].True)
+        Assert.That(Params.Take(6).ToArray(), [Is].EqualTo({1, 2, 3, 4, 5, 6}), "parameters after the change to junctions")
     End Sub
 
 End Class

@@ -261,6 +261,55 @@ Public Class JunctionWindowTests
         Assert.That(J2.JValve.LossValue2, [Is].EqualTo(20))
     End Sub
 
+    ' A user 3-K (Darby) valve given a negative Ki keeps its window open on OK (Ki and Kd were
+    ' checked in the K1 box, and only under the K Factor loss model, never with 3-K chosen).
+    <Test>
+    Public Sub Darby3KValveRefusesANegativeKi()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
+        J2.JValve.Darby3KLossType = 11
+        J2.JValve.LossValueUser = 0.5
+        J2.JValve.LossValueUser2 = 100
+        J2.JValve.LossValueUser3 = 4
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of Valve_Form)(Sub(F) TypeInto(F.TXT_Loss2, "-1"), Log), [Is].False, "OK kept the window open")
+    End Sub
+
+    ' A valve whose upstream pipe is scaled to half its 4 in, its base area the upstream pipe's
+    ' own (not reduced), takes the 4 in (both choices took the reduced diameter).
+    <Test>
+    Public Sub ValveBaseDiameterOfAPipeIsNotReduced()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        AutoConnectAll(False)
+        PipeObj(PipeIndexFromTag(1)).ScalingFactor = 50
+        Dim Diameter As Object = Nothing
+        Dim Log As DialogLog = Nothing
+        EnterJunctionWindow(Of Valve_Form)(Sub(F)
+                                               F.CMB_BaseAreaType.SelectedIndex = F.CMB_BaseAreaType.RENVEVIAListGetIndex(GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream)
+                                               Diameter = GetType(Valve_Form).GetMethod("GetBaseDiameter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, Nothing)
+                                           End Sub, Log)
+        Assert.That(CSng(Diameter), [Is].EqualTo(4 / 12).Within(0.0001))
+    End Sub
+
+    ' A valve of the user's own 3-K loss (type 11) opened and closed with OK keeps its type and its
+    ' second value (the 3-K option and the type list had no handler joined, so the list stayed
+    ' empty and OK stored type -1 and second value -1).
+    <Test>
+    Public Sub UserThreeKValveKeepsItsValuesOnOK()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
+        J2.JValve.Darby3KLossType = 11
+        J2.JValve.LossValueUser = 0.5
+        J2.JValve.LossValueUser2 = 100
+        J2.JValve.LossValueUser3 = 4
+        Dim Log As DialogLog = Nothing
+        EnterJunctionWindow(Of Valve_Form)(Sub(F)
+                                               End Sub, Log)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(J2.JValve.Darby3KLossType, [Is].EqualTo(11))
+        Assert.That(J2.JValve.LossValueUser2, [Is].EqualTo(100))
+    End Sub
+
     ' A transient table loaded with more points than its grid has rows (ResetMaxGridRowsOnDataLoad,
     ' as the junction windows load one): a column whose old last row has the optional colour takes
     ' it down the whole body, the new rows too; other columns keep theirs.

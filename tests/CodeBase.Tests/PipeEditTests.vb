@@ -142,6 +142,54 @@ Public Class PipeEditTests
         Assert.That(ModelState(), [Is].EqualTo(Pasted))
     End Sub
 
+    ' Edit > Duplicate Special with an increment of 10 (Workspace_Mod.WorkspaceDup.vb) of a
+    ' takeoff pump J3 (category 2) alone, its takeoff junction J1 left unselected: the copy J13 is made
+    ' with no error and keeps J1 as its takeoff junction.
+    <Test>
+    Public Sub DuplicateSpecialOfTakeoffPumpAloneKeepsItsTakeoffJunction()
+        BuildOnePipeModel()
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 300, 400), [Is].Empty)
+        Dim Pump = JctObj(JctTagRegister.GetObjIndexFromTag(3))
+        Pump.JPump.PumpCategory = 2
+        Pump.JPump.UpstreamJctForTakeoffCalcs = 1
+        Pump.JPump.DownstreamJctForTakeoffCalcs = -1
+        FORMWorkspace.DiagramWS.Selection.Select(Pump.GoJunction.Image)
+        FORMWorkspace.vw_ObjectSingleClicked(FORMWorkspace.DiagramWS, New Northwoods.Go.GoObjectEventArgs(Pump.GoJunction.Image, New Northwoods.Go.GoInputEventArgs()))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Edit_DuplicateSpecial.PerformClick(),
+            Function(F)
+                Dim D = TryCast(F, DuplicateSpecial_Form)
+                If D Is Nothing Then Return False
+                D.CHK_Increment.Checked = True
+                D.CMB_Increment.Text = "10"
+                AnswerNested(Sub() D.BTN_OK.PerformClick())
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(JctTagRegister.GetObjIndexFromTag(13), [Is].GreaterThan(0))
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(13)).JPump.UpstreamJctForTakeoffCalcs, [Is].EqualTo(1))
+    End Sub
+
+    ' ActionSet.vb: Rotate Icon Right on a junction, then Undo, then Redo, leaves the icon
+    ' rotated right as it was before the Undo.
+    <Test>
+    Public Sub RotateIconThenUndoThenRedo()
+        BuildOnePipeModel()
+        Dim Jct = JctObj(1).GoJunction
+        FORMWorkspace.DiagramWS.Selection.Select(Jct)
+        FORMWorkspace.vw_ObjectSingleClicked(FORMWorkspace.DiagramWS, New Northwoods.Go.GoObjectEventArgs(Jct, New Northwoods.Go.GoInputEventArgs()))
+        ' A junction with no rotation of its own shows its type's default.
+        Dim Shown = Function() If(JctObj(1).IconRotation < 0, ToolboxData(JctObj(1).JctType).UserDefaultRotation, JctObj(1).IconRotation)
+        Dim Before As Integer = Shown()
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_RotateIconsRight.PerformClick()).Messages, [Is].Empty, "rotate")
+        Dim Rotated As Integer = Shown()
+        Assert.That(Rotated, [Is].Not.EqualTo(Before))
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_Undo.PerformClick()).Messages, [Is].Empty, "undo")
+        Assert.That(Shown(), [Is].EqualTo(Before), "after undo")
+        Assert.That(RunWithDialogs(Sub() FORMMDI.tb_Workspace_Redo.PerformClick()).Messages, [Is].Empty, "redo")
+        Assert.That(Shown(), [Is].EqualTo(Rotated), "after redo")
+    End Sub
+
     ' Edit > Delete of a visible pipe (one whose number no junction has) deletes
     ' it with no prompt about hidden objects.
     <Test>
