@@ -261,16 +261,21 @@ Public Class JunctionWindowTests
         Assert.That(J2.JValve.LossValue2, [Is].EqualTo(20))
     End Sub
 
-    ' A user 3-K (Darby) valve given a negative Ki keeps its window open on OK (Ki and Kd were
-    ' checked in the K1 box, and only under the K Factor loss model, never with 3-K chosen).
-    <Test>
-    Public Sub Darby3KValveRefusesANegativeKi()
+    ''' <summary>A model whose J2 is a valve of the user's own 3-K loss (type 11): K1 0.5, Ki 100, Kd 4.</summary>
+    Private Sub ModelWithUserThreeKValve()
         ModelWithJunction(JunctionTypeEnum.VALVE, "90")
         J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
         J2.JValve.Darby3KLossType = 11
         J2.JValve.LossValueUser = 0.5
         J2.JValve.LossValueUser2 = 100
         J2.JValve.LossValueUser3 = 4
+    End Sub
+
+    ' A user 3-K (Darby) valve given a negative Ki keeps its window open on OK (Ki and Kd were
+    ' checked in the K1 box, and only under the K Factor loss model, never with 3-K chosen).
+    <Test>
+    Public Sub Darby3KValveRefusesANegativeKi()
+        ModelWithUserThreeKValve()
         Dim Log As DialogLog = Nothing
         Assert.That(EnterJunctionWindow(Of Valve_Form)(Sub(F) TypeInto(F.TXT_Loss2, "-1"), Log), [Is].False, "OK kept the window open")
     End Sub
@@ -296,12 +301,7 @@ Public Class JunctionWindowTests
     ' empty and OK stored type -1 and second value -1).
     <Test>
     Public Sub UserThreeKValveKeepsItsValuesOnOK()
-        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
-        J2.JValve.ValveSource = valveSourceEnum.valveSourceDarby3K
-        J2.JValve.Darby3KLossType = 11
-        J2.JValve.LossValueUser = 0.5
-        J2.JValve.LossValueUser2 = 100
-        J2.JValve.LossValueUser3 = 4
+        ModelWithUserThreeKValve()
         Dim Log As DialogLog = Nothing
         EnterJunctionWindow(Of Valve_Form)(Sub(F)
                                                End Sub, Log)
